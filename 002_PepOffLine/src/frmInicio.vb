@@ -1,0 +1,569 @@
+Imports System.Configuration
+
+Public Class frmInicio
+
+    Private _mThread As System.Threading.Thread
+    Private _blnProcesso As Boolean
+    Private _mThreadStatusServidor As System.Threading.Thread
+    Private _isSincronizando As Boolean
+    Private _clickedClose As String
+
+    Public Property isSincronizando
+        Get
+            Return _isSincronizando
+        End Get
+        Set(ByVal value)
+            _isSincronizando = value
+        End Set
+    End Property
+
+    Public Property clickedClose As String
+        Get
+            Return _clickedClose
+        End Get
+        Set(ByVal value As String)
+            _clickedClose = value
+        End Set
+    End Property
+
+
+    ''' <summary>
+    ''' Hides all panels, sets the layout for the profile, and starts the polling thread for the
+    ''' server status.
+    ''' </summary>
+    Public Sub frmInicio_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            pnlLabel.Visible = False
+            pnlSincronizando.Visible = False
+            pnlDesatualizado.Visible = False
+            ' The Integracao profile skips the version check and keeps only the exit menu. It goes
+            ' straight to waiting for a connection.
+            If perfil.nivel.Equals("Integracao") Then
+                Label1.Text = "PERFIL COM PERMISSÃO APENAS PARA INTEGRAÇÃO"
+                isSincronizando = False
+                pnlDesatualizado.Visible = False
+                pnlLabel.Visible = False
+                pnlLabel.Size = New Size(556, 55)
+                pnlSincronizando.Location = New Point(334, 219)
+                pnlDesatualizado.Location = New Point(232, 232)
+                Label5.Location = New Point(77, 22)
+                Label5.Text = "Aguardando Conexão ..."
+                picSincronizando.Visible = False
+                picAguardandoRede.Visible = True
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Visible = False
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Visible = False
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Visible = False
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmHelp").Visible = False
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmSair").Visible = True
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmSair").Enabled = True
+                _mThreadStatusServidor = New System.Threading.Thread(AddressOf Me.StatusServidor)
+                _mThreadStatusServidor.Start()
+
+            Else
+                Label1.Text = "ÁREA RESTRITA PARA USUÁRIOS DO PEP-ONLINE"
+                isSincronizando = False
+                pnlDesatualizado.Visible = False
+                pnlLabel.Visible = False
+                pnlLabel.Size = New Size(525, 55)
+                pnlSincronizando.Location = New Point(334, 219)
+                pnlDesatualizado.Location = New Point(232, 232)
+                Label5.Location = New Point(77, 22)
+                Label5.Text = "Aguardando Conexão ..."
+                picSincronizando.Visible = False
+                picAguardandoRede.Visible = True
+                verificarVersao()
+                _mThreadStatusServidor = New System.Threading.Thread(AddressOf Me.StatusServidor)
+                _mThreadStatusServidor.Start()
+            End If
+
+        Catch ex As Exception
+            ' Clears the sync flag so a load failure does not leave the form marked as
+            ' synchronizing.
+            isSincronizando = False
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Compares the installed version with VERSAO in the encrypted infosistema.xml under
+    ''' LocalAppData. If they differ, it shows the download panel and limits the menu to help and
+    ''' exit.
+    ''' </summary>
+    Private Sub verificarVersao()
+        If (Not perfil.nivel.Equals("Integracao")) Then
+            Dim versao As String = String.Empty
+            versao = BLL.Versao.getVersion
+            Dim versaoXml As String = String.Empty
+            ' This path is rooted at LocalAppData, while the diagnosis and summary paths use
+            ' pathXML alone.
+            Dim arquivoInfoSistema As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\infosistema.xml"
+            Dim doc As New Xml.XmlDocument
+            If IO.File.Exists(arquivoInfoSistema) Then
+                doc = New Xml.XmlDocument()
+                Dim bll_funcao As New BLL.Funcao
+                Dim txtCrypt As New System.Text.StringBuilder
+                txtCrypt.Append(IO.File.ReadAllText(arquivoInfoSistema))
+                Dim txtXML As New System.Text.StringBuilder
+                txtXML.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+                doc.LoadXml(txtXML.ToString())
+                Dim node As Xml.XmlNode = doc.SelectSingleNode("/PEPOFFLINE/INFOSISTEMA")
+                If (node.ChildNodes.Count > 0) Then
+                    versaoXml = node("VERSAO").InnerText
+                End If
+            End If
+
+            ' versaoXml stays String.Empty when the file is missing or INFOSISTEMA has no
+            ' children. The comparison then depends only on versao.
+            If versaoXml = versao Then
+                pnlDesatualizado.Visible = False
+                pnlLabel.Visible = True
+            Else
+                pnlDesatualizado.Visible = True
+                pnlLabel.Visible = False
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Visible = False
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Visible = False
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmHelp").Visible = True
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmHelp").Enabled = True
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmSair").Visible = True
+                My.Forms.MDIParent1.MenuStrip.Items.Item("fmSair").Enabled = True
+            End If
+        End If
+
+    End Sub
+
+    Private Sub btnNovaVersao_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNovaVersao.Click
+        Try
+            ' lbStatusServ shows "1" when the server is reachable. Otherwise the download is
+            ' refused with a message.
+            If My.Forms.MDIParent1.lbStatusServ.Text = "1" Then
+                BLL.Funcao.downloadPepOffline(ConfigurationManager.AppSettings.Item("pathInstalador"), New Windows.Forms.WebBrowser)
+            Else
+                MessageBox.Show("Você não tem conexão para fazer o download, aguarde o retorno.", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The close icon only hides the outdated-version panel; the menu restrictions stay in place.
+    ''' </summary>
+    Private Sub PictureBox2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox2.Click
+        Try
+            pnlDesatualizado.Visible = False
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Runs on its own thread. It checks for pending diagnoses, starts integrar when there are any,
+    ''' and refreshes the version panel.
+    ''' </summary>
+    Private Sub StatusServidor()
+        System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+        Do
+            Try
+                ' Either this form or the MDI parent sets clickedClose to 1 to stop the polling
+                ' thread. Both flags are reset to 0 on every pass.
+                If clickedClose = 1 Or My.Forms.MDIParent1.clickedClose = 1 Then
+                    _mThreadStatusServidor.Abort()
+                    Exit Sub
+                End If
+                clickedClose = 0
+                My.Forms.MDIParent1.clickedClose = 0
+
+                ' With pending diagnoses, the service is tested and the upload starts on its own
+                ' thread. The loop then ends, so it polls again only through the Catch path.
+                If verificarArquivos() Then
+                    If Not perfil.nivel.Equals("Integracao") Then
+                        Label5.Text = "Verificando Conexão ..."
+                        picAguardandoRede.Visible = True
+                    End If
+                    pnlSincronizando.Visible = True
+                    Dim app As New WsPepOffline.Service
+                    ' An exception here, including one from the service test, is handled by the
+                    ' Catch below. That Catch decides whether to keep polling.
+                    Dim online As Boolean = app.TestarWebService()
+                    Threading.Thread.Sleep(1)
+                    Label5.Location = New Point(4, 22)
+                    Label5.Text = "Sincronizando informações - aguarde ..."
+                    isSincronizando = True
+                    picSincronizando.Visible = True
+                    picAguardandoRede.Visible = False
+                    System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+                    My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Enabled = False
+                    My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Enabled = False
+                    My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Enabled = False
+                    _mThread = New System.Threading.Thread(AddressOf Me.integrar)
+
+                    ' _blnProcesso keeps a second integrar thread from starting while one runs.
+                    ' integrar sets it back to False on both success and failure.
+                    If Not _blnProcesso = True Then
+                        _mThread.Start()
+                    End If
+                    ' Set after the start check so that later passes see the upload as running.
+                    _blnProcesso = True
+                    verificarVersao()
+                    Exit Do
+                Else
+                    pnlLabel.Visible = True
+                    pnlSincronizando.Visible = False
+                    verificarVersao()
+                    If perfil.nivel.Equals("Integracao") Then
+                        MessageBox.Show("Não há arquivos para serem integrados", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End If
+                    isSincronizando = False
+                End If
+
+            Catch ex As Exception
+                isSincronizando = False
+                If clickedClose = 1 Or My.Forms.MDIParent1.clickedClose = 1 Then
+                    _mThreadStatusServidor.Abort()
+                    Exit Sub
+                End If
+                clickedClose = 0
+                My.Forms.MDIParent1.clickedClose = 0
+                ' Only Integracao users with pending diagnoses keep looping while waiting for a
+                ' connection. Every other profile stops after the first failure.
+                If perfil.nivel.Equals("Integracao") Then
+                    If verificarArquivos() Then
+                        pnlSincronizando.Visible = True
+                        Label5.Location = New Point(77, 22)
+                        Label5.Text = "Aguardando Conexão ..."
+                        picSincronizando.Visible = False
+                        picAguardandoRede.Visible = True
+                        pnlSincronizando.Visible = True
+                        Continue Do
+                    Else
+                        pnlLabel.Visible = True
+                        pnlSincronizando.Visible = False
+                        If perfil.nivel.Equals("Integracao") Then
+                            MessageBox.Show("Não há arquivos para serem integrados", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        End If
+                        Exit Do
+                    End If
+                Else
+                    pnlLabel.Visible = True
+                    pnlSincronizando.Visible = False
+                    verificarVersao()
+                    Exit Do
+                End If
+            End Try
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Uploads each stored diagnosis and its matching summary by ID_AGENDA to the online service.
+    ''' Each entry is removed from the encrypted local files once sent, and a summary of counts and
+    ''' rejected patients is shown at the end.
+    ''' </summary>
+    Public Sub integrar()
+
+        Try
+
+            Dim bll_funcao As New BLL.Funcao, txtCrypt As New System.Text.StringBuilder
+
+            Dim xml As String = ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
+            Dim xmlResumo As String = ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"
+
+            Dim doc As New Xml.XmlDocument
+            Dim docResumo As New Xml.XmlDocument
+            System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+
+            ' Both files must exist. If either is missing, the run aborts with a message naming
+            ' the missing one.
+            If Not IO.File.Exists(xml) And Not IO.File.Exists(xmlResumo) Then
+                Throw New Exception("Não há informações para serem importadas para o PEP-Online")
+            Else
+                If Not IO.File.Exists(xml) Then
+                    Throw New Exception("Nenhum diagnóstico cadastrado")
+                End If
+                If Not IO.File.Exists(xmlResumo) Then
+                    Throw New Exception("Nenhuma anamnese cadastrada")
+                End If
+            End If
+
+            If IO.File.Exists(xml) Or IO.File.Exists(xmlResumo) Then
+                If IO.File.Exists(xml) Then
+                    doc = New Xml.XmlDocument()
+                    bll_funcao = New BLL.Funcao
+                    txtCrypt = New System.Text.StringBuilder
+                    txtCrypt.Append(IO.File.ReadAllText(xml))
+                    Dim txtXML As New System.Text.StringBuilder
+                    txtXML.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+                    doc.LoadXml(txtXML.ToString())
+                    Dim node As Xml.XmlNode = doc.SelectSingleNode("/PEPOFFLINE")
+                    ' A diagnosis file whose /PEPOFFLINE root has no children aborts before any
+                    ' service call.
+                    If node.ChildNodes.Count = 0 Then
+                        Throw New Exception("Não há informações para serem importadas para o PEP-Online")
+                    End If
+                    Label5.Location = New Point(4, 22)
+                    Label5.Text = "Sincronizando informações - aguarde ..."
+                End If
+                If IO.File.Exists(xmlResumo) Then
+                    docResumo = New Xml.XmlDocument()
+                    bll_funcao = New BLL.Funcao
+                    txtCrypt = New System.Text.StringBuilder
+                    txtCrypt.Append(IO.File.ReadAllText(xmlResumo))
+                    Dim txtXML As New System.Text.StringBuilder
+                    txtXML.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+                    docResumo.LoadXml(txtXML.ToString())
+                    Dim nodeResumo As Xml.XmlNode = docResumo.SelectSingleNode("/PEPOFFLINE")
+                    If nodeResumo.ChildNodes.Count = 0 Then
+                        Throw New Exception("Nenhuma anamnese foi cadastrada")
+                    End If
+                End If
+
+            End If
+
+            Dim app As New WsPepOffline.Service
+            Dim u As New WsUniAcesso.Service
+            Dim auth As New WsPepOffline.AuthHeader
+            Dim sistema As String = ConfigurationManager.AppSettings("SISTEMA")
+            Dim idUsrSist As String = perfil.idUsrSist
+            Dim metodoAcesso As String = "<ACCESS_METHOD_KEY>"
+            Dim passw As String = "<ACCESS_PASSWORD>"
+            ' The access key must be obtained and set in the AuthHeader before the first call on
+            ' app.
+            Dim password As String = u.RetornaChaveAcesso(idUsrSist, sistema, ConfigurationManager.AppSettings("PERMISSAO"), "WsPepOffLine", metodoAcesso, passw)
+            auth.Operador = idUsrSist
+            auth.Sistema = ConfigurationManager.AppSettings("SISTEMA")
+            auth.Servico = "WsPepOffLine"
+            auth.Password = password
+
+            app.AuthHeaderValue = auth
+            bll_funcao = New BLL.Funcao
+            txtCrypt = New System.Text.StringBuilder
+            ' The diagnosis file is decrypted again here, and the loop below iterates this freshly
+            ' loaded doc.
+            txtCrypt.Append(IO.File.ReadAllText(xml))
+
+            Dim txtXML2 As New System.Text.StringBuilder
+            txtXML2.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+
+            doc.LoadXml(txtXML2.ToString())
+            Dim cont As Integer = 0
+            Dim textoFalha As New System.Text.StringBuilder
+            Dim idProntu As String = "0"
+            Dim vetor(2) As String
+            Dim listaTxt As New Generic.List(Of String())
+            Dim chave As Object
+            Dim erro As String = String.Empty
+            Dim codPessoa As String = String.Empty
+
+            For Each node As Xml.XmlNode In doc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO")
+
+                If Not IsNothing(node) Then
+
+                    Dim vlrCidPr As String = node("CIDPRINCIPAL").InnerText
+                    Dim vlrCidPrDesc As String = node("CIDPRINCIPALDESC").InnerText
+                    Dim vlrCidSec As String = node("CIDSECUNDARIO").InnerText
+                    Dim vlrCidSecDesc As String = node("CIDSECUNDARIODESC").InnerText
+
+
+                    Dim idEmpresaSist As String = node("ID_EMPRESA_SIST").InnerText
+                    Dim idAgenda As String = node("ID_AGENDA").InnerText
+                    Dim idInstal As String = node("ID_INSTAL").InnerText
+                    Dim idPessoa As String = node("ID_PESSOA").InnerText
+                    Dim idPrestador As String = node("ID_PRESTADOR").InnerText
+                    Dim idUsrSistDiag As String = node("ID_USR_SIST").InnerText
+                    Dim data_ini_prontu As String = node("DATA_INI_PRONTU").InnerText
+                    Dim dash As String = ""
+                    Dim descricao As String = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString
+                    Dim data_fim_prontu As String = node("DATA_FIM_PRONTU").InnerText
+                    Dim procedimentosDescricao As String = node("DESCRICAO").InnerText
+
+                    codPessoa = idPessoa
+                    Dim dataIniProntu As String = node("DATA_INI_PRONTU").InnerText
+
+                    bll_funcao = New BLL.Funcao
+                    txtCrypt = New System.Text.StringBuilder
+                    txtCrypt.Append(IO.File.ReadAllText(xmlResumo))
+
+                    Dim txtXML As New System.Text.StringBuilder
+                    txtXML.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+
+                    docResumo.LoadXml(txtXML.ToString())
+
+                    ' The patient name is read before the insert so the failure branch can list
+                    ' it. If no summary has this ID_AGENDA, the lookup yields Nothing and the
+                    ' whole run ends in the outer Catch.
+                    Dim nomePac As String = docResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]").Item("NOME_PAC").InnerText
+                    idProntu = app.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSistDiag, data_ini_prontu, dash, descricao, data_fim_prontu, procedimentosDescricao)
+
+                    ' The service returns the new record id as digits. Any other reply counts as a
+                    ' patient not registered online: the name goes to textoFalha and the diagnosis
+                    ' stays in the file for a later run.
+                    If System.Text.RegularExpressions.Regex.IsMatch(idProntu, "^[0-9]+$") Then
+
+                        ' ID_DIAG_CID_PRINC is passed through unchanged as the key of the
+                        ' diagnosis record.
+                        chave = node("ID_DIAG_CID_PRINC").InnerText
+                        erro = app.InserirDiagPac(chave, idEmpresaSist, idProntu, idUsrSistDiag, data_ini_prontu, data_fim_prontu, "", "")
+                        ' A reply other than "OK" aborts the run before the local entry is
+                        ' removed.
+                        If Not erro = "OK" Then
+                            Throw New Exception("Erro ao incluir diagnostico.")
+                        End If
+
+                        vetor(0) = idPessoa
+                        vetor(1) = idAgenda
+                        listaTxt.Add(vetor)
+
+                        ' Removes the sent diagnosis from the in-memory document and saves it as
+                        ' plain XML, then re-reads that text, encrypts it and overwrites the same
+                        ' file. The entry is deleted locally only after both the record and the
+                        ' diagnosis inserts have returned.
+                        Dim noApagar As Xml.XmlNode = node.SelectSingleNode("/PEPOFFLINE[DIAGNOSTICO[ID_AGENDA=" + idAgenda + "][ID_PESSOA=" & idPessoa & "]]")
+                        noApagar.RemoveChild(node.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" + idAgenda + "][ID_PESSOA=" & idPessoa & "]"))
+                        doc.Save(ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
+
+                        txtCrypt = New System.Text.StringBuilder
+                        txtCrypt.Append(IO.File.ReadAllText(ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"))
+
+                        Dim txtXML2x As New System.Text.StringBuilder
+                        txtXML2x.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+
+                        Dim gravador As IO.StreamWriter
+                        gravador = IO.File.CreateText(ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
+                        gravador.Write(txtXML2x.ToString())
+                        gravador.Flush()
+                        gravador.Close()
+
+                        bll_funcao = New BLL.Funcao
+                        txtCrypt = New System.Text.StringBuilder
+                        ' The summary file is read again because an earlier pass may have
+                        ' rewritten it encrypted with entries removed. This keeps docResumo in
+                        ' line with the disk.
+                        txtCrypt.Append(IO.File.ReadAllText(xmlResumo))
+
+                        txtXML2 = New System.Text.StringBuilder
+                        txtXML2.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+
+                        docResumo.LoadXml(txtXML2.ToString())
+                        ' If no summary has this ID_AGENDA, only the diagnosis is sent and cont
+                        ' does not change.
+                        Dim resumo_n As Xml.XmlNode = docResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]")
+                        If Not IsNothing(resumo_n) Then
+                            ' For the summary insert, ID_EMPRESA_SIST, ID_USR_SIST and ID_AGENDA
+                            ' come from the summary node and replace the values read from the
+                            ' diagnosis.
+                            idEmpresaSist = resumo_n("ID_EMPRESA_SIST").InnerText
+                            idUsrSistDiag = resumo_n("ID_USR_SIST").InnerText
+                            Dim DT_HORA_RESP As String = resumo_n("DT_HORA_RESP").InnerText
+                            Dim txtResumo As String = resumo_n("RESUMO").InnerText
+                            Dim notas As String = ""
+                            idAgenda = resumo_n("ID_AGENDA").InnerText
+
+                            Dim descricao2 As String = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString
+
+                            erro = app.InserirRespPac(idEmpresaSist, idUsrSistDiag, DT_HORA_RESP, txtResumo, notas, idAgenda, idProntu, descricao2)
+
+                            ' cont counts summary inserts and picks the wording of the final
+                            ' message: 0, 1 or more than 1.
+                            cont = cont + 1
+
+                            If Not erro = "OK" Then
+                                Throw New Exception("Erro ao incluir resumo")
+                            End If
+
+                            vetor(0) = idPessoa
+                            vetor(1) = idAgenda
+                            listaTxt.Add(vetor)
+
+                            ' The summary is removed and re-encrypted the same way as the
+                            ' diagnosis. This happens only after InserirRespPac returned "OK".
+                            Dim noApagarResumo As Xml.XmlNode = docResumo.SelectSingleNode("/PEPOFFLINE[RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]]")
+                            noApagarResumo.RemoveChild(noApagarResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]"))
+                            docResumo.Save(ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml")
+
+                            txtCrypt = New System.Text.StringBuilder
+                            txtCrypt.Append(IO.File.ReadAllText(ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"))
+
+                            Dim txtXML2xSumario As New System.Text.StringBuilder
+                            txtXML2xSumario.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+
+                            Dim gravador2 As IO.StreamWriter
+                            gravador2 = IO.File.CreateText(ConfigurationManager.AppSettings("pathXML") & "/resumoconsulta.xml")
+                            gravador2.Write(txtXML2xSumario.ToString())
+                            gravador2.Flush()
+                            gravador2.Close()
+
+                            ' Only the "Medico" profile also writes the anamnesis locally.
+                            If perfil.nivel = "Medico" Then
+                                bll_funcao = New BLL.Funcao
+                                bll_funcao.inserirAnamnese(idProntu, codPessoa, idAgenda, dataIniProntu, txtResumo, nomePac, vlrCidPr, vlrCidPrDesc, vlrCidSec, vlrCidSecDesc, procedimentosDescricao, ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"))
+                            End If
+                        End If
+
+                    Else
+                        textoFalha.Append(vbCrLf + nomePac)
+                    End If
+                End If
+            Next
+
+            ' Resets the state set when sync started and re-enables the menus disabled in
+            ' StatusServidor.
+            _blnProcesso = False
+            pnlSincronizando.Visible = False
+            Label1.Visible = True
+            pnlLabel.Visible = True
+            isSincronizando = False
+            My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Enabled = True
+            My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Enabled = True
+            My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Enabled = True
+            ' This paragraph is appended only when at least one patient was rejected, that is,
+            ' when textoFalha is not empty.
+            Dim textoPacientesNaoCadastrados As String = vbCrLf + vbCrLf + "Os pacientes abaixo não estão cadastrados no PEP." + vbCrLf + "Favor providenciar o cadastramento e tente novamente mais tarde."
+
+            If (cont = 0) Then
+                ' IIf evaluates both branches, but both are plain strings here.
+                MessageBox.Show("Nenhum registro foi incluído no PEP-Online. " & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ElseIf (cont = 1) Then
+                MessageBox.Show("Integração realizada com sucesso, " + cont.ToString + " registro cadastrado." & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            ElseIf (cont > 1) Then
+                MessageBox.Show("Integração realizada com sucesso, " + cont.ToString + " registros foram cadastrados." & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
+        Catch ex As Exception
+            _blnProcesso = False
+            ' On any failure the flag is cleared so the next sync can start. The menus disabled in
+            ' StatusServidor stay disabled.
+            pnlSincronizando.Visible = False
+            MessageBox.Show(ex.Message, "ALERTA", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Returns True only when diagnostico.xml decrypts and its /PEPOFFLINE root has children. A
+    ''' missing file returns the Boolean default False, as does an error after the message is shown.
+    ''' </summary>
+    Private Function verificarArquivos() As Boolean
+
+        Try
+
+            Dim xml As String = ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
+
+            If IO.File.Exists(xml) Then
+                Dim doc As New Xml.XmlDocument()
+                Dim bll_funcao As New BLL.Funcao
+                Dim txtCrypt As New System.Text.StringBuilder
+                txtCrypt.Append(IO.File.ReadAllText(xml))
+                Dim txtXML As New System.Text.StringBuilder
+                txtXML.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+                doc.LoadXml(txtXML.ToString())
+                Dim node As Xml.XmlNode = doc.SelectSingleNode("/PEPOFFLINE")
+                If node.ChildNodes.Count > 0 Then
+                    Return True
+                Else
+                    Return False
+                End If
+            End If
+
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Function
+
+End Class

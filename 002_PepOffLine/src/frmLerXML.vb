@@ -1,0 +1,32 @@
+Public Class frmLerXML
+
+    Private Sub btnCarregarXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCarregarXML.Click
+        Dim OpenFileDialog As New OpenFileDialog
+        OpenFileDialog.Title = "Abrir Como"
+        OpenFileDialog.FileName = "Nome Arquivo"
+        OpenFileDialog.Filter = "Arquivo Xml (*.xml)|*.xml"
+        Dim xml As String = OpenFileDialog.FileName
+        Dim resultado As DialogResult
+        Dim strArquivo As String
+        resultado = OpenFileDialog.ShowDialog
+        strArquivo = OpenFileDialog.ToString
+        If strArquivo.IndexOf(".xml") <> -1 Then
+            ' The path is cut from the dialog's ToString text at the last colon, stepping back one
+            ' character to the drive letter, e.g. "...FileName: C:\d\a.xml" gives "C:\d\a.xml".
+            Me.TextBox1.Text = strArquivo.Substring(strArquivo.LastIndexOf(":", strArquivo.Length) - 1, strArquivo.Length - strArquivo.LastIndexOf(":", strArquivo.Length) + 1)
+        End If
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Dim sbXmlOriginal As New Text.StringBuilder
+        ' TextBox1 holds the path chosen with btnCarregarXML; if it is still empty, ReadAllText
+        ' throws.
+        sbXmlOriginal.Append(System.IO.File.ReadAllText(Me.TextBox1.Text))
+
+        Dim oFuncao As New BLL.Funcao
+        Dim sbXmlCryptografado As New Text.StringBuilder
+        sbXmlCryptografado.Append(oFuncao.DecryptXML(sbXmlOriginal, System.Configuration.ConfigurationManager.AppSettings("chave")))
+        Me.TextBox2.Text = sbXmlCryptografado.ToString
+    End Sub
+
+End Class
