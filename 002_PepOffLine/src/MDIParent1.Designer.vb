@@ -28,6 +28,8 @@
         Me.fmIntegracao = New System.Windows.Forms.ToolStripMenuItem()
         Me.IntegrarComPEPOnlineToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.VerificarWebServiceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.fmUsuario = New System.Windows.Forms.ToolStripMenuItem()
+        Me.AlterarSenhaToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.fmHelp = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
         Me.DownloadPepOfflineToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
@@ -54,7 +56,7 @@
         'MenuStrip
         '
         Me.MenuStrip.BackColor = System.Drawing.Color.FromArgb(CType(CType(226, Byte), Integer), CType(CType(225, Byte), Integer), CType(CType(189, Byte), Integer))
-        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.fmAgenda, Me.fmIntegracao, Me.fmHelp, Me.fmSair})
+        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.fmAgenda, Me.fmIntegracao, Me.fmUsuario, Me.fmHelp, Me.fmSair})
         Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip.Name = "MenuStrip"
         Me.MenuStrip.Size = New System.Drawing.Size(632, 24)
@@ -132,6 +134,24 @@
         Me.VerificarWebServiceToolStripMenuItem.Name = "VerificarWebServiceToolStripMenuItem"
         Me.VerificarWebServiceToolStripMenuItem.Size = New System.Drawing.Size(194, 22)
         Me.VerificarWebServiceToolStripMenuItem.Text = "Verificar WebService"
+        '
+        'fmUsuario
+        '
+        Me.fmUsuario.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AlterarSenhaToolStripMenuItem})
+        Me.fmUsuario.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
+        Me.fmUsuario.ForeColor = System.Drawing.Color.Black
+        Me.fmUsuario.Name = "fmUsuario"
+        Me.fmUsuario.Size = New System.Drawing.Size(62, 20)
+        Me.fmUsuario.Text = "&Usuário"
+        '
+        'AlterarSenhaToolStripMenuItem
+        '
+        Me.AlterarSenhaToolStripMenuItem.BackColor = System.Drawing.Color.FromArgb(CType(CType(244, Byte), Integer), CType(CType(245, Byte), Integer), CType(CType(239, Byte), Integer))
+        Me.AlterarSenhaToolStripMenuItem.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.AlterarSenhaToolStripMenuItem.ForeColor = System.Drawing.Color.Black
+        Me.AlterarSenhaToolStripMenuItem.Name = "AlterarSenhaToolStripMenuItem"
+        Me.AlterarSenhaToolStripMenuItem.Size = New System.Drawing.Size(174, 22)
+        Me.AlterarSenhaToolStripMenuItem.Text = "Alterar Senha"
         '
         'fmHelp
         '
@@ -282,6 +302,8 @@
 
     End Sub
     Friend WithEvents fmHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents fmUsuario As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AlterarSenhaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolTip As System.Windows.Forms.ToolTip

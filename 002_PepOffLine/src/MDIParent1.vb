@@ -76,6 +76,14 @@ Public Class MDIParent1
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
+    Private Sub AlterarSenhaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AlterarSenhaToolStripMenuItem.Click
+        Try
+            frmAlterarSenha.MdiParent = Me
+            frmAlterarSenha.Show()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
     Private Sub SalvarEmDiscoExternoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalvarEmDiscoExternoToolStripMenuItem.Click
         Try
 
@@ -170,7 +178,7 @@ Public Class MDIParent1
             ' lbStatusServ keeps its designer text, so the integration and check menus answer
             ' "Conectando servidor..." and download reports no connection.
             If primeiraVez = "0" Then
-                IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "\Carregando.gif")
+                IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "/Carregando.gif")
                 _mThreadStatusServidor = New Threading.Thread(AddressOf StatusServidor)
                 _mThreadStatusServidor.Start()
             End If
@@ -899,7 +907,7 @@ Public Class MDIParent1
                     ' itself.
                     Threading.Thread.Sleep(1)
 
-                    IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "\ball_greenS.gif")
+                    IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "/ball_greenS.gif")
                     Me.lbStatusServ.Text = "1"
                     Me.ToolStripStatusLabel.Text = "Cooperativa Exemplo - Status do Servidor: Conectado - "
                     Me.ToolStripStatusLabel.ForeColor = Color.Green
@@ -913,7 +921,7 @@ Public Class MDIParent1
                 Else
                     clickedClose = 0
                     frmInicio.clickedClose = 0
-                    IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "\ball_redS.gif")
+                    IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "/ball_redS.gif")
                     Me.lbStatusServ.Text = "0"
                     Me.ToolStripStatusLabel.Text = "Cooperativa Exemplo - Status do Servidor: Desconectado"
                     Me.ToolStripStatusLabel.ForeColor = Color.Red

@@ -38,10 +38,10 @@ Public Class frmAgenda
 
             If perfil.nivel = "Medico" Then
                 ' Levels other than Medico and Secretaria leave picPerfil empty.
-                picPerfil.Image = Image.FromFile(Apoio.ProgramFilesx86() & ConfigurationManager.AppSettings("pathImage") & "\Medico.jpg")
+                picPerfil.Image = Image.FromFile(Apoio.ProgramFilesx86() & ConfigurationManager.AppSettings("pathImage") & "/Medico.jpg")
 
             ElseIf perfil.nivel = "Secretaria" Then
-                picPerfil.Image = Image.FromFile(Apoio.ProgramFilesx86() & ConfigurationManager.AppSettings("pathImage") & "\Secretaria.jpg")
+                picPerfil.Image = Image.FromFile(Apoio.ProgramFilesx86() & ConfigurationManager.AppSettings("pathImage") & "/Secretaria.jpg")
             End If
 
 

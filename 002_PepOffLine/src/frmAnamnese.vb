@@ -151,7 +151,7 @@ Public Class frmAnamnese
                 With CType(.Columns(5), DataGridViewImageColumn)
                     .Width = 30
                     .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-                    .Image = System.Drawing.Image.FromFile(Apoio.ProgramFilesx86() + ConfigurationManager.AppSettings("pathImage") + "\search.gif")
+                    .Image = System.Drawing.Image.FromFile(Apoio.ProgramFilesx86() + ConfigurationManager.AppSettings("pathImage") + "/search.gif")
                     .ToolTipText = "Selecionar"
                 End With
 
@@ -203,10 +203,10 @@ Public Class frmAnamnese
         Try
             If dgvRetorno.Visible = True Then
                 dgvRetorno.Visible = False
-                picMedicamento.Image = System.Drawing.Image.FromFile("\images\plus.GIF")
+                picMedicamento.Image = System.Drawing.Image.FromFile(Apoio.ProgramFilesx86() + ConfigurationManager.AppSettings("pathImage") + "/plus.GIF")
             Else
                 dgvRetorno.Visible = True
-                picMedicamento.Image = System.Drawing.Image.FromFile("\images\minus.GIF")
+                picMedicamento.Image = System.Drawing.Image.FromFile(Apoio.ProgramFilesx86() + ConfigurationManager.AppSettings("pathImage") + "/minus.GIF")
             End If
 
         Catch ex As Exception
@@ -218,10 +218,10 @@ Public Class frmAnamnese
         Try
             If dgvResAnamnese.Visible = True Then
                 dgvResAnamnese.Visible = False
-                picResAnamnese.Image = System.Drawing.Image.FromFile("\images\plus.GIF")
+                picResAnamnese.Image = System.Drawing.Image.FromFile(Apoio.ProgramFilesx86() + ConfigurationManager.AppSettings("pathImage") + "/plus.GIF")
             Else
                 dgvResAnamnese.Visible = True
-                picResAnamnese.Image = System.Drawing.Image.FromFile("\images\minus.GIF")
+                picResAnamnese.Image = System.Drawing.Image.FromFile(Apoio.ProgramFilesx86() + ConfigurationManager.AppSettings("pathImage") + "/minus.GIF")
             End If
 
         Catch ex As Exception
@@ -233,10 +233,10 @@ Public Class frmAnamnese
         Try
             If dgvServDiagter.Visible = True Then
                 dgvServDiagter.Visible = False
-                picServDiagter.Image = System.Drawing.Image.FromFile("\images\plus.GIF")
+                picServDiagter.Image = System.Drawing.Image.FromFile(Apoio.ProgramFilesx86() + ConfigurationManager.AppSettings("pathImage") + "/plus.GIF")
             Else
                 dgvServDiagter.Visible = True
-                picServDiagter.Image = System.Drawing.Image.FromFile("\images\minus.GIF")
+                picServDiagter.Image = System.Drawing.Image.FromFile(Apoio.ProgramFilesx86() + ConfigurationManager.AppSettings("pathImage") + "/minus.GIF")
             End If
 
         Catch ex As Exception

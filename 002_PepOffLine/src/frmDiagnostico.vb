@@ -256,7 +256,7 @@ Public Class frmDiagnostico
                     .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                     ' The image is loaded from disk on every refresh. A missing file throws and
                     ' stops the listing.
-                    .Image = Bitmap.FromFile(Apoio.ProgramFilesx86 & ConfigurationManager.AppSettings("pathImage") & "\trash_16x16.gif")
+                    .Image = Bitmap.FromFile(Apoio.ProgramFilesx86 & ConfigurationManager.AppSettings("pathImage") & "/trash_16x16.gif")
                     .ToolTipText = "Excluir"
                 End With
                 primeiraVez = True

@@ -1,0 +1,14 @@
+#!/usr/bin/env bash
+# Builds and starts PepOffLine under Mono. LocalAppData holds the data folder (the sample data
+# is copied there when it is missing) and ProgramFiles(x86) points at the program's folder, where
+# pathImage finds the images.
+set -e
+here="$(cd "$(dirname "$0")" && pwd)"
+dotnet build -c Release -v q --nologo "$here/PepOffLine.sln" >/dev/null
+app="$here/002_PepOffLine/src/bin/Release/net48"
+export MONO_IOMAP=all LANG=pt_BR.UTF-8 LocalAppData="${LocalAppData:-$HOME/.pepoffline}"
+if [ ! -d "$LocalAppData/PepOffLine/XML" ]; then
+    mkdir -p "$LocalAppData/PepOffLine/XML"
+    cp "$here"/002_PepOffLine/src/Dados/*.xml "$LocalAppData/PepOffLine/XML/"
+fi
+exec env "ProgramFiles(x86)=$app" mono "$app/PepOffLine.exe" "$@"
