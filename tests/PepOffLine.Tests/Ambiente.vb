@@ -1,0 +1,84 @@
+''' <summary>
+''' Test helpers: a fresh data folder with the sample data under LocalAppData, the encrypted XML
+''' files read and written as the program does, and the message boxes answered as a user would.
+''' </summary>
+Public Module Ambiente
+
+    Public ReadOnly Property Chave As String
+        Get
+            Return ConfigurationManager.AppSettings("chave")
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Points LocalAppData at a new folder holding a copy of the sample data, and ProgramFiles(x86)
+    ''' at the program's folder with its images; returns the data folder.
+    ''' </summary>
+    Public Function NovaPasta() As String
+        Dim raiz As String = Path.Combine(Path.GetTempPath(), "pep-" & Guid.NewGuid().ToString("N"))
+        Dim dados As String = Path.Combine(raiz, "PepOffLine", "XML")
+        Directory.CreateDirectory(dados)
+        For Each arquivo As String In Directory.GetFiles(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dados"))
+            File.Copy(arquivo, Path.Combine(dados, Path.GetFileName(arquivo)))
+        Next
+        Environment.SetEnvironmentVariable("LocalAppData", raiz)
+        Environment.SetEnvironmentVariable("ProgramFiles(x86)", AppDomain.CurrentDomain.BaseDirectory)
+        Return dados
+    End Function
+
+    Public Function Ler(ByVal dados As String, ByVal nome As String) As XmlDocument
+        Dim doc As New XmlDocument
+        doc.LoadXml(New BLL.Funcao().DecryptXML(New Text.StringBuilder(File.ReadAllText(Path.Combine(dados, nome))), Chave))
+        Return doc
+    End Function
+
+    Public Sub Gravar(ByVal dados As String, ByVal nome As String, ByVal xml As String)
+        File.WriteAllText(Path.Combine(dados, nome), New BLL.Funcao().EncryptXML(New Text.StringBuilder(xml), Chave))
+    End Sub
+
+    Public Sub Entrar(ByVal nivel As String)
+        perfil = New BLL.Perfil("DR. CARLOS ALMEIDA", "CLINICA MEDICA", nivel, "1", "501", "101")
+    End Sub
+
+    ''' <summary>
+    ''' Runs acao while a timer answers every message box it opens: each text is collected, and the
+    ''' answers are given in turn (OK, or Yes for a question, once they run out).
+    ''' </summary>
+    Public Function Responder(ByVal acao As Action, ByVal ParamArray respostas() As DialogResult) As List(Of String)
+        Dim textos As New List(Of String)
+        Dim fila As New Queue(Of DialogResult)(respostas)
+        Dim campo = GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic).GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim relogio As New Timer With {.Interval = 50}
+        AddHandler relogio.Tick, Sub()
+                                     For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If form.Visible AndAlso campo.DeclaringType.IsInstanceOfType(form) Then
+                                             textos.Add(CStr(campo.GetValue(form)))
+                                             form.DialogResult = If(fila.Count > 0, fila.Dequeue(), DialogResult.Yes)
+                                         End If
+                                     Next
+                                 End Sub
+        relogio.Start()
+        Try
+            acao()
+            Esperar(Function() False, 200)
+        Finally
+            relogio.Stop()
+            relogio.Dispose()
+        End Try
+        Return textos
+    End Function
+
+    ''' <summary>
+    ''' Pumps the message loop until condicao holds or the time runs out.
+    ''' </summary>
+    Public Function Esperar(ByVal condicao As Func(Of Boolean), Optional ByVal milissegundos As Integer = 10000) As Boolean
+        Dim limite As Date = Date.Now.AddMilliseconds(milissegundos)
+        Do Until condicao()
+            If Date.Now > limite Then Return False
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        Return True
+    End Function
+
+End Module
