@@ -214,6 +214,7 @@ Public Class frmInicio
                         MessageBox.Show("Não há arquivos para serem integrados", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End If
                     isSincronizando = False
+                    Exit Do
                 End If
 
             Catch ex As Exception

@@ -41,6 +41,39 @@ Public Module Ambiente
     End Sub
 
     ''' <summary>
+    ''' Opens the main window as the program starts it: its default instance, with no profile.
+    ''' </summary>
+    Public Function AbrirJanela() As MDIParent1
+        perfil = Nothing
+        Dim janela As MDIParent1 = Global.PepOffLine.My.MyProject.Forms.MDIParent1
+        janela.Show()
+        Application.DoEvents()
+        Return janela
+    End Function
+
+    ''' <summary>
+    ''' Types login and password into the open sign-in form and presses OK; returns the messages.
+    ''' </summary>
+    Public Function Entrar(ByVal janela As MDIParent1, ByVal login As String, ByVal senha As String) As List(Of String)
+        Dim frm As frmLogin = janela.MdiChildren.OfType(Of frmLogin).Single()
+        frm.txtLogin.Text = login
+        frm.txtSenha.Text = senha
+        Return Responder(Sub() frm.btnOk.PerformClick())
+    End Function
+
+    ''' <summary>
+    ''' Stops the server-status threads through the close flags, as Sair does, and closes the window.
+    ''' </summary>
+    Public Sub Fechar(ByVal janela As MDIParent1)
+        Global.PepOffLine.My.MyProject.Forms.frmInicio.clickedClose = "1"
+        Esperar(Function()
+                    janela.clickedClose = "1"
+                    Return janela._mThreadStatusServidor Is Nothing OrElse Not janela._mThreadStatusServidor.IsAlive
+                End Function)
+        janela.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Runs acao while a timer answers every message box it opens: each text is collected, and the
     ''' answers are given in turn (OK, or Yes for a question, once they run out).
     ''' </summary>
