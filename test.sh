@@ -6,5 +6,5 @@ here="$(cd "$(dirname "$0")" && pwd)"
 dotnet build -c Release -v q --nologo "$here/PepOffLine.sln"
 export MONO_IOMAP=all LANG=pt_BR.UTF-8
 mono "$here/stubs/WsStandIn/bin/Release/net48/WsStandIn.exe" > /tmp/pepoffline-standin.log 2>&1 &
-trap "kill $!" EXIT
+trap "kill $! 2>/dev/null || true" EXIT
 mono "$here/tests/PepOffLine.Tests/bin/Release/net48/PepOffLine.Tests.exe"

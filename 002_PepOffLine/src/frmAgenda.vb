@@ -520,7 +520,9 @@ Public Class frmAgenda
 
                     End If
 
-                    LerProximosHorariosVagos()
+                    ' The grid is rebuilt once the edit has ended; rebuilding it inside the edit
+                    ' removes the cell being committed.
+                    Me.BeginInvoke(New MethodInvoker(AddressOf LerProximosHorariosVagos))
 
                 End If
 

@@ -56,6 +56,7 @@ Partial Class frmDiagnostico
         Me.btnCancelar = New System.Windows.Forms.Button
         Me.btnConcluir = New System.Windows.Forms.Button
         Me.btnFechar = New System.Windows.Forms.Button
+        Me.btnSolicSadt = New System.Windows.Forms.Button
         Me.picFechar = New System.Windows.Forms.PictureBox
         Me.dgvCid = New System.Windows.Forms.DataGridView
         Me.COD_DIAG_CID = New System.Windows.Forms.DataGridViewTextBoxColumn
@@ -421,6 +422,19 @@ Partial Class frmDiagnostico
         Me.ToolTip1.SetToolTip(Me.btnFechar, "FECHAR")
         Me.btnFechar.UseVisualStyleBackColor = True
         '
+        'btnSolicSadt
+        '
+        Me.btnSolicSadt.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnSolicSadt.FlatStyle = System.Windows.Forms.FlatStyle.Flat
+        Me.btnSolicSadt.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btnSolicSadt.Location = New System.Drawing.Point(368, 12)
+        Me.btnSolicSadt.Name = "btnSolicSadt"
+        Me.btnSolicSadt.Size = New System.Drawing.Size(110, 23)
+        Me.btnSolicSadt.TabIndex = 21
+        Me.btnSolicSadt.Text = "Solicitar SADT"
+        Me.ToolTip1.SetToolTip(Me.btnSolicSadt, "SOLICITAR SADT / INTERNAÇÃO")
+        Me.btnSolicSadt.UseVisualStyleBackColor = True
+        '
         'picFechar
         '
         Me.picFechar.Cursor = System.Windows.Forms.Cursors.Hand
@@ -516,6 +530,7 @@ Partial Class frmDiagnostico
         Me.pnlGroupButtons.Controls.Add(Me.btnCancelar)
         Me.pnlGroupButtons.Controls.Add(Me.btnConcluir)
         Me.pnlGroupButtons.Controls.Add(Me.btnFechar)
+        Me.pnlGroupButtons.Controls.Add(Me.btnSolicSadt)
         Me.pnlGroupButtons.Controls.Add(Me.dgvDiag)
         Me.pnlGroupButtons.Location = New System.Drawing.Point(12, 380)
         Me.pnlGroupButtons.Name = "pnlGroupButtons"
@@ -587,6 +602,7 @@ Partial Class frmDiagnostico
     Friend WithEvents picFechar As System.Windows.Forms.PictureBox
     Friend WithEvents dgvDiag As System.Windows.Forms.DataGridView
     Friend WithEvents btnFechar As System.Windows.Forms.Button
+    Friend WithEvents btnSolicSadt As System.Windows.Forms.Button
     Friend WithEvents txtCidPrinc As System.Windows.Forms.TextBox
     Friend WithEvents lbPaciente As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label

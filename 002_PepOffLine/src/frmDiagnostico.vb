@@ -721,6 +721,21 @@ Public Class frmDiagnostico
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Opens the SADT request with the codes and diagnosis text as they stand on the form.
+    ''' </summary>
+    Private Sub btnSolicSadt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSolicSadt.Click
+        Try
+            Dim frm As New frmSolicSadt
+            frm.CidPrimario = txtCidPrinc.Text
+            frm.CidSecundario = txtCidSec.Text
+            frm.Diagnostico = txtDiagnostico.Text
+            frm.ShowDialog(Me)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
     Private Sub LimparCampos()
         txtDiagnostico.Text = ""
         txtCidPrinc.Text = ""
@@ -758,12 +773,13 @@ Public Class frmDiagnostico
 
             Dim xDocc As New XmlDocument With {.XmlResolver = Nothing}
             xDocc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
+            ' The code goes first: TextChanged on the code box clears the description box.
             If tipoCid = "Principal" Then
-                TextBox1.Text = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & lst.Item(0)("COD_DIAG_CID").InnerText.ToString.ToUpper & "']")("DESCR").InnerText
                 txtCidPrinc.Text = lst.Item(0)("COD_DIAG_CID").InnerText
+                TextBox1.Text = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & lst.Item(0)("COD_DIAG_CID").InnerText.ToString.ToUpper & "']")("DESCR").InnerText
             ElseIf tipoCid = "Secundario" Then
-                TextBox2.Text = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & lst.Item(0)("COD_DIAG_CID").InnerText.ToString.ToUpper & "']")("DESCR").InnerText
                 txtCidSec.Text = lst.Item(0)("COD_DIAG_CID").InnerText
+                TextBox2.Text = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & lst.Item(0)("COD_DIAG_CID").InnerText.ToString.ToUpper & "']")("DESCR").InnerText
             End If
             pnlGroupButtons.Top = 213
             ' Returns the buttons panel to the position used when the picker is closed.

@@ -301,10 +301,10 @@ Public Class frmTodasConsultas
 
             Next
 
-            ' Assigning Text drops earlier formatting, and the control stores each line break as a
-            ' single vbLf, so vbCr and vbCrLf from s both shrink to one character. Every offset
-            ' below is therefore taken from RichTextBox1.Text, never from s.
-            RichTextBox1.Text = s.ToString
+            ' Assigning Text drops earlier formatting, and each line break is stored as a single vbLf
+            ' (vbCr and vbCrLf from s are turned into one here), so every offset below is taken
+            ' from RichTextBox1.Text, never from s.
+            RichTextBox1.Text = s.ToString.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf)
 
             Dim seleciona(2) As String
             For pos As Integer = 0 To RichTextBox1.Text.Length - 1
@@ -565,7 +565,7 @@ Public Class frmTodasConsultas
 
             ' Same formatting pass as in the full history; offsets come from the control's text,
             ' where line breaks are single vbLf.
-            RichTextBox1.Text = s.ToString
+            RichTextBox1.Text = s.ToString.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf)
 
             Dim seleciona(2) As String
             For pos As Integer = 0 To RichTextBox1.Text.Length - 1

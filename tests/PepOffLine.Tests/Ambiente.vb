@@ -54,11 +54,11 @@ Public Module Ambiente
     ''' <summary>
     ''' Types login and password into the open sign-in form and presses OK; returns the messages.
     ''' </summary>
-    Public Function Entrar(ByVal janela As MDIParent1, ByVal login As String, ByVal senha As String) As List(Of String)
+    Public Function Entrar(ByVal janela As MDIParent1, ByVal login As String, ByVal senha As String, Optional ByVal esperadas As Integer = 0) As List(Of String)
         Dim frm As frmLogin = janela.MdiChildren.OfType(Of frmLogin).Single()
         frm.txtLogin.Text = login
         frm.txtSenha.Text = senha
-        Return Responder(Sub() frm.btnOk.PerformClick())
+        Return Responder(Sub() frm.btnOk.PerformClick(), esperadas)
     End Function
 
     ''' <summary>
@@ -74,17 +74,18 @@ Public Module Ambiente
     End Sub
 
     ''' <summary>
-    ''' Runs acao while a timer answers every message box it opens: each text is collected, and the
-    ''' answers are given in turn (OK, or Yes for a question, once they run out).
+    ''' Runs acao while a timer answers every message box it opens, also those of worker threads,
+    ''' until esperadas boxes were seen: each text is collected and the answers are given in turn
+    ''' (Yes once they run out).
     ''' </summary>
-    Public Function Responder(ByVal acao As Action, ByVal ParamArray respostas() As DialogResult) As List(Of String)
+    Public Function Responder(ByVal acao As Action, Optional ByVal esperadas As Integer = 0, Optional ByVal respostas As DialogResult() = Nothing) As List(Of String)
         Dim textos As New List(Of String)
-        Dim fila As New Queue(Of DialogResult)(respostas)
+        Dim fila As New Queue(Of DialogResult)(If(respostas, {}))
         Dim campo = GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic).GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim relogio As New Timer With {.Interval = 50}
         AddHandler relogio.Tick, Sub()
                                      For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If form.Visible AndAlso campo.DeclaringType.IsInstanceOfType(form) Then
+                                         If form.Visible AndAlso campo.DeclaringType.IsInstanceOfType(form) AndAlso form.DialogResult = DialogResult.None Then
                                              textos.Add(CStr(campo.GetValue(form)))
                                              form.DialogResult = If(fila.Count > 0, fila.Dequeue(), DialogResult.Yes)
                                          End If
@@ -93,6 +94,7 @@ Public Module Ambiente
         relogio.Start()
         Try
             acao()
+            Esperar(Function() textos.Count >= esperadas)
             Esperar(Function() False, 200)
         Finally
             relogio.Stop()
@@ -100,6 +102,48 @@ Public Module Ambiente
         End Try
         Return textos
     End Function
+
+    ''' <summary>
+    ''' Runs acao, which opens a T as a dialog, works that dialog with usar once it shows, then
+    ''' closes it. A failure inside usar is raised here, after acao returns.
+    ''' </summary>
+    Public Sub ComDialogo(Of T As Form)(ByVal acao As Action, ByVal usar As Action(Of T))
+        Dim aberto As Boolean = False
+        Dim falha As Exception = Nothing
+        Dim relogio As New Timer With {.Interval = 50}
+        AddHandler relogio.Tick, Sub()
+                                     Dim frm As T = Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible)
+                                     If frm Is Nothing OrElse aberto Then Return
+                                     aberto = True
+                                     relogio.Stop()
+                                     Try
+                                         usar(frm)
+                                     Catch ex As Exception
+                                         falha = ex
+                                     Finally
+                                         frm.Close()
+                                     End Try
+                                 End Sub
+        relogio.Start()
+        Try
+            acao()
+        Finally
+            relogio.Dispose()
+        End Try
+        Assert.True(aberto, GetType(T).Name & " não abriu")
+        If falha IsNot Nothing Then Throw New Exception(falha.Message, falha)
+    End Sub
+
+    ''' <summary>
+    ''' Raises an event of a control as the mouse does, through its protected On... method.
+    ''' </summary>
+    Public Sub Disparar(ByVal controle As Control, ByVal metodo As String, ByVal args As EventArgs)
+        controle.GetType().GetMethod(metodo, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {args.GetType()}, Nothing).Invoke(controle, {args})
+    End Sub
+
+    Public Sub ClicarCelula(ByVal grade As DataGridView, ByVal coluna As Integer, ByVal linha As Integer)
+        Disparar(grade, "OnCellClick", New DataGridViewCellEventArgs(coluna, linha))
+    End Sub
 
     ''' <summary>
     ''' Pumps the message loop until condicao holds or the time runs out.

@@ -65,10 +65,7 @@ Public Class InicioTests
         NovaPasta()
         Dim janela As MDIParent1 = AbrirJanela()
         Try
-            Dim mensagens As List(Of String) = Entrar(janela, "INTEGRA", "INT123")
-            Esperar(Function() mensagens.Count > 0)
-
-            Assert.Equal({"Não há arquivos para serem integrados"}, mensagens)
+            Assert.Equal({"Não há arquivos para serem integrados"}, Entrar(janela, "INTEGRA", "INT123", 1))
             For Each item As String In {"fmAgenda", "fmIntegracao", "fmUsuario", "fmHelp"}
                 Assert.False(janela.MenuStrip.Items(item).Available, item)
             Next
