@@ -103,6 +103,10 @@ Public Class Funcao
             noVar.AppendChild(noDESCR_DIAG_CID_PRODMED_RETORNO)
             noVar.AppendChild(noNOME_PACIENTE_PRODMED_RETORNO)
             noVar.AppendChild(noID_AGENDA_RESUMOCONSULTA)
+            ' The patient record and its report also read these; the upload has no value for them.
+            For Each campo As String In New String() {"ID_EXEC", "SEXO", "DT_NASCIMENTO", "DESCR_ESPEC"}
+                noVar.AppendChild(documentoXMLAnamnese.CreateElement(campo))
+            Next
             documentoXMLAnamnese.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(noVar)
 
             'RESANAMNESE

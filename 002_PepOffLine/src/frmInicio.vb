@@ -94,8 +94,7 @@ Public Class frmInicio
             Dim versao As String = String.Empty
             versao = BLL.Versao.getVersion
             Dim versaoXml As String = String.Empty
-            ' This path is rooted at LocalAppData, while the diagnosis and summary paths use
-            ' pathXML alone.
+            ' Rooted at LocalAppData, like every other local file.
             Dim arquivoInfoSistema As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\infosistema.xml"
             Dim doc As New Xml.XmlDocument
             If IO.File.Exists(arquivoInfoSistema) Then
@@ -265,8 +264,8 @@ Public Class frmInicio
 
             Dim bll_funcao As New BLL.Funcao, txtCrypt As New System.Text.StringBuilder
 
-            Dim xml As String = ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
-            Dim xmlResumo As String = ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"
+            Dim xml As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
+            Dim xmlResumo As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"
 
             Dim doc As New Xml.XmlDocument
             Dim docResumo As New Xml.XmlDocument
@@ -419,16 +418,16 @@ Public Class frmInicio
                         ' diagnosis inserts have returned.
                         Dim noApagar As Xml.XmlNode = node.SelectSingleNode("/PEPOFFLINE[DIAGNOSTICO[ID_AGENDA=" + idAgenda + "][ID_PESSOA=" & idPessoa & "]]")
                         noApagar.RemoveChild(node.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" + idAgenda + "][ID_PESSOA=" & idPessoa & "]"))
-                        doc.Save(ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
+                        doc.Save(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
 
                         txtCrypt = New System.Text.StringBuilder
-                        txtCrypt.Append(IO.File.ReadAllText(ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"))
+                        txtCrypt.Append(IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"))
 
                         Dim txtXML2x As New System.Text.StringBuilder
                         txtXML2x.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
 
                         Dim gravador As IO.StreamWriter
-                        gravador = IO.File.CreateText(ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
+                        gravador = IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
                         gravador.Write(txtXML2x.ToString())
                         gravador.Flush()
                         gravador.Close()
@@ -478,16 +477,16 @@ Public Class frmInicio
                             ' diagnosis. This happens only after InserirRespPac returned "OK".
                             Dim noApagarResumo As Xml.XmlNode = docResumo.SelectSingleNode("/PEPOFFLINE[RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]]")
                             noApagarResumo.RemoveChild(noApagarResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]"))
-                            docResumo.Save(ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml")
+                            docResumo.Save(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml")
 
                             txtCrypt = New System.Text.StringBuilder
-                            txtCrypt.Append(IO.File.ReadAllText(ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"))
+                            txtCrypt.Append(IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"))
 
                             Dim txtXML2xSumario As New System.Text.StringBuilder
                             txtXML2xSumario.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
 
                             Dim gravador2 As IO.StreamWriter
-                            gravador2 = IO.File.CreateText(ConfigurationManager.AppSettings("pathXML") & "/resumoconsulta.xml")
+                            gravador2 = IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/resumoconsulta.xml")
                             gravador2.Write(txtXML2xSumario.ToString())
                             gravador2.Flush()
                             gravador2.Close()
@@ -495,7 +494,7 @@ Public Class frmInicio
                             ' Only the "Medico" profile also writes the anamnesis locally.
                             If perfil.nivel = "Medico" Then
                                 bll_funcao = New BLL.Funcao
-                                bll_funcao.inserirAnamnese(idProntu, codPessoa, idAgenda, dataIniProntu, txtResumo, nomePac, vlrCidPr, vlrCidPrDesc, vlrCidSec, vlrCidSecDesc, procedimentosDescricao, ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"))
+                                bll_funcao.inserirAnamnese(idProntu, codPessoa, idAgenda, dataIniProntu, txtResumo, nomePac, vlrCidPr, vlrCidPrDesc, vlrCidSec, vlrCidSecDesc, procedimentosDescricao, Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"))
                             End If
                         End If
 
@@ -544,7 +543,7 @@ Public Class frmInicio
 
         Try
 
-            Dim xml As String = ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
+            Dim xml As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
 
             If IO.File.Exists(xml) Then
                 Dim doc As New Xml.XmlDocument()

@@ -52,6 +52,18 @@ Public Module Ambiente
     End Function
 
     ''' <summary>
+    ''' The main window with a profile already set, so Load skips the sign-in and, with primeiraVez
+    ''' "0", starts the server-status thread; returned once the stand-in answered.
+    ''' </summary>
+    Public Function JanelaConectada() As MDIParent1
+        Dim janela As MDIParent1 = Global.PepOffLine.My.MyProject.Forms.MDIParent1
+        janela.primeiraVez = "0"
+        janela.Show()
+        Assert.True(Esperar(Function() janela.lbStatusServ.Text = "1"), "o stand-in não respondeu")
+        Return janela
+    End Function
+
+    ''' <summary>
     ''' Types login and password into the open sign-in form and presses OK; returns the messages.
     ''' </summary>
     Public Function Entrar(ByVal janela As MDIParent1, ByVal login As String, ByVal senha As String, Optional ByVal esperadas As Integer = 0) As List(Of String)
@@ -65,7 +77,9 @@ Public Module Ambiente
     ''' Stops the server-status threads through the close flags, as Sair does, and closes the window.
     ''' </summary>
     Public Sub Fechar(ByVal janela As MDIParent1)
-        Global.PepOffLine.My.MyProject.Forms.frmInicio.clickedClose = "1"
+        For Each inicio As frmInicio In janela.MdiChildren.OfType(Of frmInicio)
+            inicio.clickedClose = "1"
+        Next
         Esperar(Function()
                     janela.clickedClose = "1"
                     Return janela._mThreadStatusServidor Is Nothing OrElse Not janela._mThreadStatusServidor.IsAlive
