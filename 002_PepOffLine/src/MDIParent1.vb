@@ -880,7 +880,7 @@ Public Class MDIParent1
 
     ''' <summary>
     ''' Runs on its own thread and probes the service in an endless loop until an exit is requested,
-    ''' updating the menu icon, lbStatusServ and the status bar each round.
+    ''' updating the menu icon, lbStatusServ and the status bar when the status changes.
     ''' </summary>
     Private Sub StatusServidor()
         Control.CheckForIllegalCrossThreadCalls = False
@@ -907,12 +907,18 @@ Public Class MDIParent1
                     ' itself.
                     Threading.Thread.Sleep(1)
 
-                    IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "/ball_greenS.gif")
-                    Me.lbStatusServ.Text = "1"
-                    Me.ToolStripStatusLabel.Text = "Cooperativa Exemplo - Status do Servidor: Conectado - "
-                    Me.ToolStripStatusLabel.ForeColor = Color.Green
-                    Me.ToolStripStatusLabel1.Text = "Você já pode utilizar o PEP Online"
-                    Me.ToolStripStatusLabel1.ForeColor = Color.Blue
+                    ' The window is updated on its own thread, and only when the status changes: its
+                    ' drawing is not safe from two threads at once.
+                    If Me.lbStatusServ.Text <> "1" Then
+                        Me.Invoke(Sub()
+                                      IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "/ball_greenS.gif")
+                                      Me.lbStatusServ.Text = "1"
+                                      Me.ToolStripStatusLabel.Text = "Cooperativa Exemplo - Status do Servidor: Conectado - "
+                                      Me.ToolStripStatusLabel.ForeColor = Color.Green
+                                      Me.ToolStripStatusLabel1.Text = "Você já pode utilizar o PEP Online"
+                                      Me.ToolStripStatusLabel1.ForeColor = Color.Blue
+                                  End Sub)
+                    End If
                 End If
             Catch ode As ObjectDisposedException
             Catch ex As Exception
@@ -921,11 +927,15 @@ Public Class MDIParent1
                 Else
                     clickedClose = 0
                     frmInicio.clickedClose = 0
-                    IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "/ball_redS.gif")
-                    Me.lbStatusServ.Text = "0"
-                    Me.ToolStripStatusLabel.Text = "Cooperativa Exemplo - Status do Servidor: Desconectado"
-                    Me.ToolStripStatusLabel.ForeColor = Color.Red
-                    Me.ToolStripStatusLabel1.Text = ""
+                    If Me.lbStatusServ.Text <> "0" Then
+                        Me.Invoke(Sub()
+                                      IntegrarComPEPOnlineToolStripMenuItem.Image = Image.FromFile(ProgramFilesx86() & System.Configuration.ConfigurationManager.AppSettings("pathImage") & "/ball_redS.gif")
+                                      Me.lbStatusServ.Text = "0"
+                                      Me.ToolStripStatusLabel.Text = "Cooperativa Exemplo - Status do Servidor: Desconectado"
+                                      Me.ToolStripStatusLabel.ForeColor = Color.Red
+                                      Me.ToolStripStatusLabel1.Text = ""
+                                  End Sub)
+                    End If
                 End If
             End Try
         End While

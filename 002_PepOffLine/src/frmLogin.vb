@@ -60,11 +60,11 @@ Public Class frmLogin
             Next
             mdi.MenuStrip.Visible = True
 
+            FormOpen(True, frmInicio, mdi, FormWindowState.Maximized)
+
             ' Load runs again with the profile set, so it now starts the server-status thread.
             mdi.primeiraVez = "0"
             mdi.MDIParent1_Load(mdi, EventArgs.Empty)
-
-            FormOpen(True, frmInicio, mdi, FormWindowState.Maximized)
             Me.Close()
 
         Catch ex As Exception
