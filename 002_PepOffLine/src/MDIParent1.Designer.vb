@@ -34,6 +34,7 @@
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
         Me.DownloadPepOfflineToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.LerXMLToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.fmSair = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusStrip = New System.Windows.Forms.StatusStrip()
         Me.ToolStripStatusLabel = New System.Windows.Forms.ToolStripStatusLabel()
@@ -155,7 +156,7 @@
         '
         'fmHelp
         '
-        Me.fmHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator8, Me.DownloadPepOfflineToolStripMenuItem1, Me.AboutToolStripMenuItem})
+        Me.fmHelp.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator8, Me.DownloadPepOfflineToolStripMenuItem1, Me.LerXMLToolStripMenuItem, Me.AboutToolStripMenuItem})
         Me.fmHelp.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold)
         Me.fmHelp.ForeColor = System.Drawing.Color.Black
         Me.fmHelp.Name = "fmHelp"
@@ -177,6 +178,15 @@
         Me.DownloadPepOfflineToolStripMenuItem1.Name = "DownloadPepOfflineToolStripMenuItem1"
         Me.DownloadPepOfflineToolStripMenuItem1.Size = New System.Drawing.Size(174, 22)
         Me.DownloadPepOfflineToolStripMenuItem1.Text = "Download PepOffline"
+        '
+        'LerXMLToolStripMenuItem
+        '
+        Me.LerXMLToolStripMenuItem.BackColor = System.Drawing.Color.FromArgb(CType(CType(244, Byte), Integer), CType(CType(245, Byte), Integer), CType(CType(239, Byte), Integer))
+        Me.LerXMLToolStripMenuItem.Font = New System.Drawing.Font("Tahoma", 8.25!)
+        Me.LerXMLToolStripMenuItem.ForeColor = System.Drawing.Color.Black
+        Me.LerXMLToolStripMenuItem.Name = "LerXMLToolStripMenuItem"
+        Me.LerXMLToolStripMenuItem.Size = New System.Drawing.Size(174, 22)
+        Me.LerXMLToolStripMenuItem.Text = "Ler XML criptografado"
         '
         'AboutToolStripMenuItem
         '
@@ -306,6 +316,7 @@
     Friend WithEvents AlterarSenhaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LerXMLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolTip As System.Windows.Forms.ToolTip
     Friend WithEvents ToolStripStatusLabel As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents StatusStrip As System.Windows.Forms.StatusStrip

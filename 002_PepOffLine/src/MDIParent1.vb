@@ -102,7 +102,7 @@ Public Class MDIParent1
                 ' Only the folder of the chosen name is kept, and the copy is always named
                 ' agenda.xml. For example, C:\Docs\copia.xml gives C:\Docs\, and the file written
                 ' is C:\Docs\agenda.xml.
-                strPath = strPath.Substring(0, strPath.LastIndexOf("\") + 1)
+                strPath = strPath.Substring(0, strPath.LastIndexOf(IO.Path.DirectorySeparatorChar) + 1)
                 ' The pathXML setting is appended to LocalAppData with no separator, so it has to
                 ' begin with one.
                 infoReader = New System.IO.FileInfo(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\agenda.xml")
@@ -963,6 +963,15 @@ Public Class MDIParent1
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
         Try
             Dim frm As New frmAbout
+            frm.ShowDialog()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
+    End Sub
+
+    Private Sub LerXMLToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LerXMLToolStripMenuItem.Click
+        Try
+            Dim frm As New frmLerXML
             frm.ShowDialog()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)

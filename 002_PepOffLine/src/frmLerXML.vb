@@ -9,11 +9,9 @@ Public Class frmLerXML
         Dim resultado As DialogResult
         Dim strArquivo As String
         resultado = OpenFileDialog.ShowDialog
-        strArquivo = OpenFileDialog.ToString
+        strArquivo = OpenFileDialog.FileName
         If strArquivo.IndexOf(".xml") <> -1 Then
-            ' The path is cut from the dialog's ToString text at the last colon, stepping back one
-            ' character to the drive letter, e.g. "...FileName: C:\d\a.xml" gives "C:\d\a.xml".
-            Me.TextBox1.Text = strArquivo.Substring(strArquivo.LastIndexOf(":", strArquivo.Length) - 1, strArquivo.Length - strArquivo.LastIndexOf(":", strArquivo.Length) + 1)
+            Me.TextBox1.Text = strArquivo
         End If
     End Sub
 
@@ -27,6 +25,14 @@ Public Class frmLerXML
         Dim sbXmlCryptografado As New Text.StringBuilder
         sbXmlCryptografado.Append(oFuncao.DecryptXML(sbXmlOriginal, System.Configuration.ConfigurationManager.AppSettings("chave")))
         Me.TextBox2.Text = sbXmlCryptografado.ToString
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Try
+            Me.Close()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
 End Class

@@ -85,23 +85,32 @@ Public Module Ambiente
                     Return janela._mThreadStatusServidor Is Nothing OrElse Not janela._mThreadStatusServidor.IsAlive
                 End Function)
         janela.Dispose()
+        ' Sair flags the default frmInicio as closed, which only the end of the process clears.
+        Global.PepOffLine.My.MyProject.Forms.frmInicio = Nothing
     End Sub
 
     ''' <summary>
     ''' Runs acao while a timer answers every message box it opens, also those of worker threads,
     ''' until esperadas boxes were seen: each text is collected and the answers are given in turn
-    ''' (Yes once they run out).
+    ''' (Yes once they run out). A file dialog is answered with arquivo, typed in and confirmed.
     ''' </summary>
-    Public Function Responder(ByVal acao As Action, Optional ByVal esperadas As Integer = 0, Optional ByVal respostas As DialogResult() = Nothing) As List(Of String)
+    Public Function Responder(ByVal acao As Action, Optional ByVal esperadas As Integer = 0, Optional ByVal respostas As DialogResult() = Nothing, Optional ByVal arquivo As String = Nothing) As List(Of String)
+        Const Privado As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim textos As New List(Of String)
         Dim fila As New Queue(Of DialogResult)(If(respostas, {}))
-        Dim campo = GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic).GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim campo = GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic).GetField("msgbox_text", Privado)
+        Dim dono = GetType(CommonDialog).GetNestedType("DialogForm", Reflection.BindingFlags.NonPublic).GetField("owner", Privado)
         Dim relogio As New Timer With {.Interval = 50}
         AddHandler relogio.Tick, Sub()
                                      For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                         If form.Visible AndAlso campo.DeclaringType.IsInstanceOfType(form) AndAlso form.DialogResult = DialogResult.None Then
+                                         If Not form.Visible Then Continue For
+                                         If campo.DeclaringType.IsInstanceOfType(form) AndAlso form.DialogResult = DialogResult.None Then
                                              textos.Add(CStr(campo.GetValue(form)))
                                              form.DialogResult = If(fila.Count > 0, fila.Dequeue(), DialogResult.Yes)
+                                         ElseIf arquivo IsNot Nothing AndAlso dono.DeclaringType.IsInstanceOfType(form) Then
+                                             Dim dialogo As Object = dono.GetValue(form)
+                                             CType(GetType(FileDialog).GetField("fileNameComboBox", Privado).GetValue(dialogo), ComboBox).Text = arquivo
+                                             GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Privado).Invoke(dialogo, {dialogo, EventArgs.Empty})
                                          End If
                                      Next
                                  End Sub

@@ -149,6 +149,23 @@ Public Class IntegracaoTests
     End Sub
 
     <Fact>
+    Public Sub Sair_com_pendencias_envia_e_depois_fecha()
+        Dim dados As String = NovaPasta()
+        Entrar("Medico")
+        Pendentes(dados, Diagnostico("1002", "9002"), Resumo("1002", "9002", "MARIA OLIVEIRA"))
+        Dim janela As MDIParent1 = JanelaConectada()
+        Try
+            janela.NewToolStripMenuItem.PerformClick()
+            janela.AlterarSenhaToolStripMenuItem.PerformClick()
+            Assert.Equal({"Deseja sair do Sistema?", "Integração realizada com sucesso, 1 registro cadastrado."}, Responder(Sub() janela.fmSair.PerformClick(), 2))
+            Assert.True(Esperar(Function() Not janela.Visible))
+        Finally
+            Fechar(janela)
+        End Try
+        Assert.Equal(0, Contar(dados, "diagnostico.xml"))
+    End Sub
+
+    <Fact>
     Public Sub Status_do_servidor_acompanha_o_stand_in()
         NovaPasta()
         Entrar("Medico")
