@@ -18,6 +18,7 @@ Module Servidor
 
     Sub Main(ByVal args As String())
         Dim porta As String = If(args.Length > 0, args(0), "18080")
+        Console.OutputEncoding = Text.Encoding.UTF8
         pacientes = New HashSet(Of String)(IO.File.ReadAllLines(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pacientes.txt")).Select(Function(l) l.Trim()))
         Dim ouvinte As New HttpListener
         ouvinte.Prefixes.Add("http://localhost:" & porta & "/")

@@ -8,6 +8,7 @@ Public Module Programa
 
     Public Function Main(ByVal args As String()) As Integer
         Dim resultado As Xunit.Runners.ExecutionCompleteInfo = Nothing
+        Console.OutputEncoding = Text.Encoding.UTF8
         Using runner As Xunit.Runners.AssemblyRunner = Xunit.Runners.AssemblyRunner.WithoutAppDomain(GetType(Programa).Assembly.Location)
             runner.OnTestPassed = Sub(t) Console.WriteLine("[OK]   " & t.TestDisplayName)
             runner.OnTestSkipped = Sub(t) Console.WriteLine("[SKIP] " & t.TestDisplayName)
