@@ -4,7 +4,7 @@ Imports System.Xml
 Imports System.Windows.Forms
 Public Class Funcao
 
-    Public Sub inserirAnamnese(ByVal idProntuPac As String, ByVal idPessoaPac As String, ByVal idAgenda As String, ByVal dtAtend As String, ByVal descrAnamnese As String, ByVal nomePaciente As String, ByVal cidPrincipal As String, ByVal cidPrincipalDesc As String, ByVal cidSecundario As String, ByVal cidSecundarioDesc As String, ByVal txtDiag As String, ByVal pathXML As String, ByVal chave As String)
+    Public Sub inserirAnamnese(ByVal idProntuPac As String, ByVal idPessoaPac As String, ByVal idAgenda As String, ByVal dtAtend As String, ByVal descrAnamnese As String, ByVal nomePaciente As String, ByVal cidPrincipal As String, ByVal cidPrincipalDesc As String, ByVal cidSecundario As String, ByVal cidSecundarioDesc As String, ByVal txtDiag As String, ByVal pathXML As String, ByVal chave As String, ByVal idExec As String)
         Try
             Dim noVar As XmlNode
             Dim noID_PESSOA_PAC_RESUMO_CONSULTA As XmlNode
@@ -72,6 +72,7 @@ Public Class Funcao
             noVar.AppendChild(noID_PRONTU_PAC_RESUMOCONSULTA)
             noVar.AppendChild(noID_PRONTU_PAC_ANAMNESE)
             noVar.AppendChild(noORDEM_ANAMNESE)
+            noVar.AppendChild(documentoXMLAnamnese.CreateElement("ID_EXEC")).InnerText = idExec
             documentoXMLAnamnese.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(noVar)
 
             'HISTPRODMES
@@ -103,10 +104,11 @@ Public Class Funcao
             noVar.AppendChild(noDESCR_DIAG_CID_PRODMED_RETORNO)
             noVar.AppendChild(noNOME_PACIENTE_PRODMED_RETORNO)
             noVar.AppendChild(noID_AGENDA_RESUMOCONSULTA)
-            ' The patient record and its report also read these; the upload has no value for them.
+            ' The patient record and its report also read these; the upload has no value for the last three.
             For Each campo As String In New String() {"ID_EXEC", "SEXO", "DT_NASCIMENTO", "DESCR_ESPEC"}
                 noVar.AppendChild(documentoXMLAnamnese.CreateElement(campo))
             Next
+            noVar("ID_EXEC").InnerText = idExec
             documentoXMLAnamnese.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(noVar)
 
             'RESANAMNESE

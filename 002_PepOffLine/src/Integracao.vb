@@ -346,7 +346,7 @@ Public Class Integracao
 
                                 func = New Funcao
                                 func.inserirAnamnese(id_paciente, id_pessoa_temp, id_agenda_resumo, CodigoBarras, id_daldaren_resumo, motivo_atend, peso, altura, pas, frequencia, reavaliar,
-                                                     Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"))
+                                                     Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"), id_prestador)
                             End If
                         End If
 

@@ -647,7 +647,8 @@ Public Class MDIParent1
                                                    cidOrigemDesc, _
                                                    descrProntu, _
                                                    System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML"), _
-                                                   System.Configuration.ConfigurationManager.AppSettings("chave"))
+                                                   System.Configuration.ConfigurationManager.AppSettings("chave"), _
+                                                   idPrestador)
 
                             End If
                         End If

@@ -494,7 +494,7 @@ Public Class frmInicio
                             ' Only the "Medico" profile also writes the anamnesis locally.
                             If perfil.nivel = "Medico" Then
                                 bll_funcao = New BLL.Funcao
-                                bll_funcao.inserirAnamnese(idProntu, codPessoa, idAgenda, dataIniProntu, txtResumo, nomePac, vlrCidPr, vlrCidPrDesc, vlrCidSec, vlrCidSecDesc, procedimentosDescricao, Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"))
+                                bll_funcao.inserirAnamnese(idProntu, codPessoa, idAgenda, dataIniProntu, txtResumo, nomePac, vlrCidPr, vlrCidPrDesc, vlrCidSec, vlrCidSecDesc, procedimentosDescricao, Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"), idPrestador)
                             End If
                         End If
 

@@ -65,7 +65,8 @@ Public Class frmLogin
             ' Load runs again with the profile set, so it now starts the server-status thread.
             mdi.primeiraVez = "0"
             mdi.MDIParent1_Load(mdi, EventArgs.Empty)
-            Me.Close()
+            ' Hidden, not closed: it stays an MDI child, which Sair and Visualizar Agenda count.
+            Me.Hide()
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)

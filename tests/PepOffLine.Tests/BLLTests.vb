@@ -47,7 +47,7 @@ Public Class BLLTests
     Public Sub inserirAnamnese_acrescenta_a_consulta_ao_historico()
         Dim dados As String = NovaPasta()
 
-        Call New BLL.Funcao().inserirAnamnese("8001", "9002", "1002", "15/12/2026 08:40:00", "Tosse seca", "MARIA OLIVEIRA", "J02", "FARINGITE AGUDA", "", "", "FARINGITE", dados, Chave)
+        Call New BLL.Funcao().inserirAnamnese("8001", "9002", "1002", "15/12/2026 08:40:00", "Tosse seca", "MARIA OLIVEIRA", "J02", "FARINGITE AGUDA", "", "", "FARINGITE", dados, Chave, "101")
 
         Dim doc As XmlDocument = Ler(dados, "anamnese.xml")
         Assert.Equal("15/12/2026 08:40", doc.SelectSingleNode("/PEPOFFLINE/ANAMNESE/HISTCONSULTA[ID_PROD_MED=8001]/DT_ATEND").InnerText)

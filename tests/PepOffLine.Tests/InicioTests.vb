@@ -12,7 +12,7 @@ Public Class InicioTests
             Assert.Equal("501", perfil.idUsrSist)
             Assert.True(janela.MenuStrip.Visible)
             Assert.True(janela.MenuStrip.Items("fmAgenda").Enabled)
-            Assert.DoesNotContain(janela.MdiChildren, Function(f) TypeOf f Is frmLogin)
+            Assert.False(janela.MdiChildren.OfType(Of frmLogin).Single().Visible)
             Dim inicio As frmInicio = janela.MdiChildren.OfType(Of frmInicio).Single()
             Assert.False(inicio.pnlDesatualizado.Visible)
             Assert.True(janela.MenuStrip.Items("fmAgenda").Available)
@@ -55,6 +55,9 @@ Public Class InicioTests
             Assert.False(janela.MenuStrip.Items("fmIntegracao").Available)
             Assert.True(janela.MenuStrip.Items("fmHelp").Available)
             Assert.True(janela.MenuStrip.Items("fmSair").Available)
+
+            Assert.Equal({"Deseja sair do Sistema?"}, Responder(Sub() janela.fmSair.PerformClick()))
+            Assert.False(janela.Visible)
         Finally
             Fechar(janela)
         End Try

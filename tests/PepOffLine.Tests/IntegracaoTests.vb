@@ -36,11 +36,17 @@ Public Class IntegracaoTests
         End Try
         Assert.Equal(0, Contar(dados, "diagnostico.xml"))
         Assert.Equal(0, Contar(dados, "resumoconsulta.xml"))
+        Dim historico As XmlDocument = Ler(dados, "anamnese.xml")
+        Assert.Equal("101", historico.SelectSingleNode("/PEPOFFLINE/ANAMNESE/HISTCONSULTA[ID_PESSOA=9002]/ID_EXEC").InnerText)
+        Assert.Equal("101", historico.SelectSingleNode("/PEPOFFLINE/ANAMNESE/HISTPRODMES[ID_PESSOA=9002]/ID_EXEC").InnerText)
 
         Dim ficha As New frmAnamnese With {.idPessoa = "9002", .paciente = "MARIA OLIVEIRA"}
         Try
             Assert.Empty(Responder(Sub() ficha.Show()))
             Assert.Equal("15/12/2026 08:40", ficha.dgvHistCons.Rows.Cast(Of DataGridViewRow).Single().Cells(1).Value)
+            Assert.Equal("J02 - FARINGITE AGUDA", ficha.dgvHistCons.Rows(0).Cells(2).Value)
+            ComDialogo(Of frmTodasConsultas)(Sub() ClicarCelula(ficha.dgvHistCons, 5, 0),
+                                             Sub(relatorio) Assert.Contains("J02", relatorio.RichTextBox1.Text))
             ComDialogo(Of frmTodasConsultas)(Sub() ficha.btnTodasConsultas.PerformClick(),
                                              Sub(relatorio) Assert.Contains("Tosse seca", relatorio.RichTextBox1.Text))
         Finally

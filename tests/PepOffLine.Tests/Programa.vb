@@ -9,6 +9,10 @@ Public Module Programa
     Public Function Main(ByVal args As String()) As Integer
         Dim resultado As Xunit.Runners.ExecutionCompleteInfo = Nothing
         Console.OutputEncoding = Text.Encoding.UTF8
+        ' Every test is a program session in this one process. A status thread that Sair aborts in
+        ' the middle of a call keeps its connection, and Mono's default of two per host then stalls
+        ' the later sessions' calls for good.
+        Net.ServicePointManager.DefaultConnectionLimit = 100
         Using runner As Xunit.Runners.AssemblyRunner = Xunit.Runners.AssemblyRunner.WithoutAppDomain(GetType(Programa).Assembly.Location)
             runner.OnTestPassed = Sub(t) Console.WriteLine("[OK]   " & t.TestDisplayName)
             runner.OnTestSkipped = Sub(t) Console.WriteLine("[SKIP] " & t.TestDisplayName)
