@@ -104,11 +104,11 @@ Public Class Funcao
             noVar.AppendChild(noDESCR_DIAG_CID_PRODMED_RETORNO)
             noVar.AppendChild(noNOME_PACIENTE_PRODMED_RETORNO)
             noVar.AppendChild(noID_AGENDA_RESUMOCONSULTA)
-            ' The patient record and its report also read these; the upload has no value for the last three.
-            For Each campo As String In New String() {"ID_EXEC", "SEXO", "DT_NASCIMENTO", "DESCR_ESPEC"}
+            noVar.AppendChild(documentoXMLAnamnese.CreateElement("ID_EXEC")).InnerText = idExec
+            ' The patient record and its report also read these; the upload has no value for them.
+            For Each campo As String In New String() {"SEXO", "DT_NASCIMENTO", "DESCR_ESPEC"}
                 noVar.AppendChild(documentoXMLAnamnese.CreateElement(campo))
             Next
-            noVar("ID_EXEC").InnerText = idExec
             documentoXMLAnamnese.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(noVar)
 
             'RESANAMNESE
