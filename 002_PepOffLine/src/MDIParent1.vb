@@ -371,8 +371,9 @@ Public Class MDIParent1
             Dim newXml As New Text.StringBuilder
             Dim cripXml As New Text.StringBuilder
 
-            ' This turns off the check that would throw when this worker thread sets Label5, the
-            ' panel and the menus directly.
+            ' This turns off the cross-thread check. Even so, this worker thread changes Label5, the
+            ' panel and the menus, and shows its messages, only through Invoke on the window's own
+            ' thread, because the drawing is not safe from two threads at once.
             Control.CheckForIllegalCrossThreadCalls = False
 
             Dim strPath As String = System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
@@ -416,8 +417,10 @@ Public Class MDIParent1
                         Throw New Exception("Não há informações para serem importadas para o PEP-Online")
                     Else
                         Me.isSincronizando = True
-                        Me.Label5.Location = New Point(4, 22)
-                        Me.Label5.Text = "Sincronizando informações - aguarde ..."
+                        Me.Invoke(Sub()
+                                      Me.Label5.Location = New Point(4, 22)
+                                      Me.Label5.Text = "Sincronizando informações - aguarde ..."
+                                  End Sub)
                     End If
                 End If
 
@@ -661,21 +664,23 @@ Public Class MDIParent1
             Next
 
             _blnProcesso = False
-            pnlSincronizando.Visible = False
-            MenuStrip.Items.Item("fmAgenda").Enabled = True
-            MenuStrip.Items.Item("fmIntegracao").Enabled = True
+            Me.Invoke(Sub()
+                          pnlSincronizando.Visible = False
+                          MenuStrip.Items.Item("fmAgenda").Enabled = True
+                          MenuStrip.Items.Item("fmIntegracao").Enabled = True
 
-            ' The list of unregistered patients is added to the message only when at least one
-            ' reply was not numeric.
-            Dim msgNaoCadastrados As String = vbCrLf & vbCrLf & "Os pacientes abaixo não estão cadastrados no PEP." & vbCrLf & "Favor providenciar o cadastramento e tente novamente mais tarde."
+                          ' The list of unregistered patients is added to the message only when at
+                          ' least one reply was not numeric.
+                          Dim msgNaoCadastrados As String = vbCrLf & vbCrLf & "Os pacientes abaixo não estão cadastrados no PEP." & vbCrLf & "Favor providenciar o cadastramento e tente novamente mais tarde."
 
-            If count = 0 Then
-                MessageBox.Show("Nenhum registro foi incluído no PEP-Online. " & IIf(mensagem.ToString.Equals(""), "", msgNaoCadastrados & mensagem.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            ElseIf count = 1 Then
-                MessageBox.Show("Integração realizada com sucesso, " & count.ToString & " registro cadastrado." & IIf(mensagem.ToString.Equals(""), "", msgNaoCadastrados & mensagem.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Else
-                MessageBox.Show("Integração realizada com sucesso, " & count.ToString & " registros foram cadastrados." & IIf(mensagem.ToString.Equals(""), "", msgNaoCadastrados & mensagem.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            End If
+                          If count = 0 Then
+                              MessageBox.Show("Nenhum registro foi incluído no PEP-Online. " & IIf(mensagem.ToString.Equals(""), "", msgNaoCadastrados & mensagem.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                          ElseIf count = 1 Then
+                              MessageBox.Show("Integração realizada com sucesso, " & count.ToString & " registro cadastrado." & IIf(mensagem.ToString.Equals(""), "", msgNaoCadastrados & mensagem.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                          Else
+                              MessageBox.Show("Integração realizada com sucesso, " & count.ToString & " registros foram cadastrados." & IIf(mensagem.ToString.Equals(""), "", msgNaoCadastrados & mensagem.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                          End If
+                      End Sub)
 
             Me.isSincronizando = False
             ' When the run was started from the exit menu, the window closes only after the result
@@ -690,11 +695,13 @@ Public Class MDIParent1
             _blnProcesso = False
             Me.isSincronizando = False
 
-            pnlSincronizando.Visible = False
-            MenuStrip.Items.Item("fmAgenda").Enabled = True
-            MenuStrip.Items.Item("fmIntegracao").Enabled = True
+            Me.Invoke(Sub()
+                          pnlSincronizando.Visible = False
+                          MenuStrip.Items.Item("fmAgenda").Enabled = True
+                          MenuStrip.Items.Item("fmIntegracao").Enabled = True
 
-            MessageBox.Show(ex.Message, "ALERTA", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                          MessageBox.Show(ex.Message, "ALERTA", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                      End Sub)
         End Try
     End Sub
 
