@@ -160,40 +160,47 @@ Public Class frmInicio
     ''' and refreshes the version panel.
     ''' </summary>
     Private Sub StatusServidor()
+        ' The window and the main window's menus are changed, and messages shown, only through
+        ' Invoke on the window's own thread: the drawing is not safe from two threads at once. The
+        ' main window is this form's MdiParent; My.Forms here would build a new one on this thread.
         System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
         Do
             Try
                 ' Either this form or the MDI parent sets clickedClose to 1 to stop the polling
                 ' thread. Both flags are reset to 0 on every pass.
-                If clickedClose = 1 Or My.Forms.MDIParent1.clickedClose = 1 Then
+                If clickedClose = 1 OrElse CType(MdiParent, MDIParent1).clickedClose = 1 Then
                     _mThreadStatusServidor.Abort()
                     Exit Sub
                 End If
                 clickedClose = 0
-                My.Forms.MDIParent1.clickedClose = 0
+                CType(MdiParent, MDIParent1).clickedClose = 0
 
                 ' With pending diagnoses, the service is tested and the upload starts on its own
                 ' thread. The loop then ends, so it polls again only through the Catch path.
                 If verificarArquivos() Then
-                    If Not perfil.nivel.Equals("Integracao") Then
-                        Label5.Text = "Verificando Conexão ..."
-                        picAguardandoRede.Visible = True
-                    End If
-                    pnlSincronizando.Visible = True
+                    Me.Invoke(Sub()
+                                  If Not perfil.nivel.Equals("Integracao") Then
+                                      Label5.Text = "Verificando Conexão ..."
+                                      picAguardandoRede.Visible = True
+                                  End If
+                                  pnlSincronizando.Visible = True
+                              End Sub)
                     Dim app As New WsPepOffline.Service
                     ' An exception here, including one from the service test, is handled by the
                     ' Catch below. That Catch decides whether to keep polling.
                     Dim online As Boolean = app.TestarWebService()
                     Threading.Thread.Sleep(1)
-                    Label5.Location = New Point(4, 22)
-                    Label5.Text = "Sincronizando informações - aguarde ..."
-                    isSincronizando = True
-                    picSincronizando.Visible = True
-                    picAguardandoRede.Visible = False
-                    System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
-                    My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Enabled = False
-                    My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Enabled = False
-                    My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Enabled = False
+                    Me.Invoke(Sub()
+                                  Label5.Location = New Point(4, 22)
+                                  Label5.Text = "Sincronizando informações - aguarde ..."
+                                  isSincronizando = True
+                                  picSincronizando.Visible = True
+                                  picAguardandoRede.Visible = False
+                                  System.Windows.Forms.Control.CheckForIllegalCrossThreadCalls = False
+                                  My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Enabled = False
+                                  My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Enabled = False
+                                  My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Enabled = False
+                              End Sub)
                     _mThread = New System.Threading.Thread(AddressOf Me.integrar)
 
                     ' _blnProcesso keeps a second integrar thread from starting while one runs.
@@ -203,50 +210,58 @@ Public Class frmInicio
                     End If
                     ' Set after the start check so that later passes see the upload as running.
                     _blnProcesso = True
-                    verificarVersao()
+                    Me.Invoke(New MethodInvoker(AddressOf verificarVersao))
                     Exit Do
                 Else
-                    pnlLabel.Visible = True
-                    pnlSincronizando.Visible = False
-                    verificarVersao()
-                    If perfil.nivel.Equals("Integracao") Then
-                        MessageBox.Show("Não há arquivos para serem integrados", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    End If
+                    Me.Invoke(Sub()
+                                  pnlLabel.Visible = True
+                                  pnlSincronizando.Visible = False
+                                  verificarVersao()
+                                  If perfil.nivel.Equals("Integracao") Then
+                                      MessageBox.Show("Não há arquivos para serem integrados", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                  End If
+                              End Sub)
                     isSincronizando = False
                     Exit Do
                 End If
 
             Catch ex As Exception
                 isSincronizando = False
-                If clickedClose = 1 Or My.Forms.MDIParent1.clickedClose = 1 Then
+                If clickedClose = 1 OrElse CType(MdiParent, MDIParent1).clickedClose = 1 Then
                     _mThreadStatusServidor.Abort()
                     Exit Sub
                 End If
                 clickedClose = 0
-                My.Forms.MDIParent1.clickedClose = 0
+                CType(MdiParent, MDIParent1).clickedClose = 0
                 ' Only Integracao users with pending diagnoses keep looping while waiting for a
                 ' connection. Every other profile stops after the first failure.
                 If perfil.nivel.Equals("Integracao") Then
                     If verificarArquivos() Then
-                        pnlSincronizando.Visible = True
-                        Label5.Location = New Point(77, 22)
-                        Label5.Text = "Aguardando Conexão ..."
-                        picSincronizando.Visible = False
-                        picAguardandoRede.Visible = True
-                        pnlSincronizando.Visible = True
+                        Me.Invoke(Sub()
+                                      pnlSincronizando.Visible = True
+                                      Label5.Location = New Point(77, 22)
+                                      Label5.Text = "Aguardando Conexão ..."
+                                      picSincronizando.Visible = False
+                                      picAguardandoRede.Visible = True
+                                      pnlSincronizando.Visible = True
+                                  End Sub)
                         Continue Do
                     Else
-                        pnlLabel.Visible = True
-                        pnlSincronizando.Visible = False
-                        If perfil.nivel.Equals("Integracao") Then
-                            MessageBox.Show("Não há arquivos para serem integrados", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        End If
+                        Me.Invoke(Sub()
+                                      pnlLabel.Visible = True
+                                      pnlSincronizando.Visible = False
+                                      If perfil.nivel.Equals("Integracao") Then
+                                          MessageBox.Show("Não há arquivos para serem integrados", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                      End If
+                                  End Sub)
                         Exit Do
                     End If
                 Else
-                    pnlLabel.Visible = True
-                    pnlSincronizando.Visible = False
-                    verificarVersao()
+                    Me.Invoke(Sub()
+                                  pnlLabel.Visible = True
+                                  pnlSincronizando.Visible = False
+                                  verificarVersao()
+                              End Sub)
                     Exit Do
                 End If
             End Try
@@ -299,8 +314,10 @@ Public Class frmInicio
                     If node.ChildNodes.Count = 0 Then
                         Throw New Exception("Não há informações para serem importadas para o PEP-Online")
                     End If
-                    Label5.Location = New Point(4, 22)
-                    Label5.Text = "Sincronizando informações - aguarde ..."
+                    Me.Invoke(Sub()
+                                  Label5.Location = New Point(4, 22)
+                                  Label5.Text = "Sincronizando informações - aguarde ..."
+                              End Sub)
                 End If
                 If IO.File.Exists(xmlResumo) Then
                     docResumo = New Xml.XmlDocument()
@@ -507,31 +524,35 @@ Public Class frmInicio
             ' Resets the state set when sync started and re-enables the menus disabled in
             ' StatusServidor.
             _blnProcesso = False
-            pnlSincronizando.Visible = False
-            Label1.Visible = True
-            pnlLabel.Visible = True
-            isSincronizando = False
-            My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Enabled = True
-            My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Enabled = True
-            My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Enabled = True
-            ' This paragraph is appended only when at least one patient was rejected, that is,
-            ' when textoFalha is not empty.
-            Dim textoPacientesNaoCadastrados As String = vbCrLf + vbCrLf + "Os pacientes abaixo não estão cadastrados no PEP." + vbCrLf + "Favor providenciar o cadastramento e tente novamente mais tarde."
+            Me.Invoke(Sub()
+                          pnlSincronizando.Visible = False
+                          Label1.Visible = True
+                          pnlLabel.Visible = True
+                          isSincronizando = False
+                          My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Enabled = True
+                          My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Enabled = True
+                          My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Enabled = True
+                          ' This paragraph is appended only when at least one patient was rejected, that is,
+                          ' when textoFalha is not empty.
+                          Dim textoPacientesNaoCadastrados As String = vbCrLf + vbCrLf + "Os pacientes abaixo não estão cadastrados no PEP." + vbCrLf + "Favor providenciar o cadastramento e tente novamente mais tarde."
 
-            If (cont = 0) Then
-                ' IIf evaluates both branches, but both are plain strings here.
-                MessageBox.Show("Nenhum registro foi incluído no PEP-Online. " & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            ElseIf (cont = 1) Then
-                MessageBox.Show("Integração realizada com sucesso, " + cont.ToString + " registro cadastrado." & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            ElseIf (cont > 1) Then
-                MessageBox.Show("Integração realizada com sucesso, " + cont.ToString + " registros foram cadastrados." & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            End If
+                          If (cont = 0) Then
+                              ' IIf evaluates both branches, but both are plain strings here.
+                              MessageBox.Show("Nenhum registro foi incluído no PEP-Online. " & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                          ElseIf (cont = 1) Then
+                              MessageBox.Show("Integração realizada com sucesso, " + cont.ToString + " registro cadastrado." & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                          ElseIf (cont > 1) Then
+                              MessageBox.Show("Integração realizada com sucesso, " + cont.ToString + " registros foram cadastrados." & IIf(textoFalha.ToString.Equals(""), "", textoPacientesNaoCadastrados + textoFalha.ToString) & "", "AVISO", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                          End If
+                      End Sub)
         Catch ex As Exception
             _blnProcesso = False
             ' On any failure the flag is cleared so the next sync can start. The menus disabled in
             ' StatusServidor stay disabled.
-            pnlSincronizando.Visible = False
-            MessageBox.Show(ex.Message, "ALERTA", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Me.Invoke(Sub()
+                          pnlSincronizando.Visible = False
+                          MessageBox.Show(ex.Message, "ALERTA", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                      End Sub)
         End Try
     End Sub
 
