@@ -532,8 +532,8 @@ Public Class frmInicio
                           My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Enabled = True
                           My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Enabled = True
                           My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Enabled = True
-                          ' This paragraph is appended only when at least one patient was rejected, that is,
-                          ' when textoFalha is not empty.
+                          ' This paragraph is appended only when at least one patient was rejected,
+                          ' that is, when textoFalha is not empty.
                           Dim textoPacientesNaoCadastrados As String = vbCrLf + vbCrLf + "Os pacientes abaixo não estão cadastrados no PEP." + vbCrLf + "Favor providenciar o cadastramento e tente novamente mais tarde."
 
                           If (cont = 0) Then
