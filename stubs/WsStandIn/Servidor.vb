@@ -1,7 +1,8 @@
 ' Stand-in for the two PEP-Online SOAP services that PepOffLine calls (WsUniAcesso and
 ' WsPepOffline, namespace http://tempuri.org/, document/literal), served together on localhost.
 ' It is not the real service: it hands out access keys, keeps the records it creates in memory,
-' knows only the patients listed in pacientes.txt, and prints each call it accepts.
+' knows only the patients listed in pacientes.txt, and prints each call it accepts. The next record
+' id is kept in proximo-prontuario.txt beside the program, so no id is handed out twice across runs.
 Imports System.Net
 Imports System.Xml
 
@@ -14,11 +15,14 @@ Module Servidor
     Private ReadOnly prontuarios As New HashSet(Of String)
     Private pacientes As HashSet(Of String)
     Private proximoProntuario As Integer = 50001
+    Private arquivoProntuario As String
     Private ultimaLinha As String
 
     Sub Main(ByVal args As String())
         Dim porta As String = If(args.Length > 0, args(0), "18080")
         Console.OutputEncoding = Text.Encoding.UTF8
+        arquivoProntuario = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "proximo-prontuario.txt")
+        If IO.File.Exists(arquivoProntuario) Then proximoProntuario = CInt(IO.File.ReadAllText(arquivoProntuario))
         pacientes = New HashSet(Of String)(IO.File.ReadAllLines(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "pacientes.txt")).Select(Function(l) l.Trim()))
         Dim ouvinte As New HttpListener
         ouvinte.Prefixes.Add("http://localhost:" & porta & "/")
@@ -69,6 +73,7 @@ Module Servidor
                         resultado = proximoProntuario.ToString()
                         prontuarios.Add(resultado)
                         proximoProntuario += 1
+                        IO.File.WriteAllText(arquivoProntuario, proximoProntuario.ToString())
                     Else
                         resultado = "Paciente não cadastrado no PEP"
                     End If
