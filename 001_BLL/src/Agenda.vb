@@ -34,14 +34,18 @@ Public Class Agenda
                 If no.ChildNodes.Count > 0 Then
                     Dim nos As XmlNode
                     nos = documentoXMLAgenda.SelectSingleNode("/PEPOFFLINE/AGENDA[ID_AGENDA=" & idAgenda.ToString() & "]")
-                    If operacao = "U" Then
-                        nos.SelectSingleNode("./ATENDIDO").InnerText = "S"
-                    ElseIf operacao = "D" Then
-                        nos.SelectSingleNode("./ATENDIDO").InnerText = String.Empty
+                    ' An agenda without this appointment, such as one imported after the visit, has
+                    ' nothing to mark.
+                    If IsNothing(nos) = False Then
+                        If operacao = "U" Then
+                            nos.SelectSingleNode("./ATENDIDO").InnerText = "S"
+                        ElseIf operacao = "D" Then
+                            nos.SelectSingleNode("./ATENDIDO").InnerText = String.Empty
+                        End If
                     End If
-                    documentoXMLAgenda.Save(pathXML & "\agenda.xml")
+                    ' Encrypted from the document in memory: the plain XML never reaches the disk.
                     conteudoAgenda = New StringBuilder
-                    conteudoAgenda.Append(File.ReadAllText(pathXML & "\agenda.xml"))
+                    conteudoAgenda.Append(documentoXMLAgenda.OuterXml)
                     conteudoAgendaEncrypt = New StringBuilder
                     conteudoAgendaEncrypt.Append(objFuncao.EncryptXML(conteudoAgenda, chave))
                     'grava informações criptografadas no arquivo XML

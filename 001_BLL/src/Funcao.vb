@@ -196,9 +196,8 @@ Public Class Funcao
             noVar.AppendChild(noID_PROD_MED_EXAME_ANAMNESE)
             documentoXMLAnamnese.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(noVar)
 
-            documentoXMLAnamnese.Save(pathAnamnese)
             conteudoAnamnese = New StringBuilder
-            conteudoAnamnese.Append(File.ReadAllText(pathXML & "\anamnese.xml"))
+            conteudoAnamnese.Append(documentoXMLAnamnese.OuterXml)
             conteudoAnamneseEncrypt = New StringBuilder
             conteudoAnamneseEncrypt.Append(objFuncao.EncryptXML(conteudoAnamnese, chave))
             'grava informações criptografadas no arquivo XML
@@ -291,7 +290,8 @@ Public Class Funcao
             Dim _encoding As Text.Encoding = Text.Encoding.UTF8
             ResultString = _encoding.GetString(ms.ToArray)
         Catch ex As Exception
-            ResultString = ex.Message.ToString
+            ' A wrong key or a damaged file reaches the caller as the error it is.
+            Throw
         End Try
 
         Return ResultString

@@ -10,21 +10,25 @@ Public Class frmLerXML
         Dim strArquivo As String
         resultado = OpenFileDialog.ShowDialog
         strArquivo = OpenFileDialog.FileName
-        If strArquivo.IndexOf(".xml") <> -1 Then
+        If strArquivo.IndexOf(".xml", StringComparison.OrdinalIgnoreCase) <> -1 Then
             Me.TextBox1.Text = strArquivo
         End If
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim sbXmlOriginal As New Text.StringBuilder
-        ' TextBox1 holds the path chosen with btnCarregarXML; if it is still empty, ReadAllText
-        ' throws.
-        sbXmlOriginal.Append(System.IO.File.ReadAllText(Me.TextBox1.Text))
+        Try
+            Dim sbXmlOriginal As New Text.StringBuilder
+            ' TextBox1 holds the path chosen with btnCarregarXML; with none chosen yet, or a file
+            ' that does not decrypt with the key, the error is shown.
+            sbXmlOriginal.Append(System.IO.File.ReadAllText(Me.TextBox1.Text))
 
-        Dim oFuncao As New BLL.Funcao
-        Dim sbXmlCryptografado As New Text.StringBuilder
-        sbXmlCryptografado.Append(oFuncao.DecryptXML(sbXmlOriginal, System.Configuration.ConfigurationManager.AppSettings("chave")))
-        Me.TextBox2.Text = sbXmlCryptografado.ToString
+            Dim oFuncao As New BLL.Funcao
+            Dim sbXmlCryptografado As New Text.StringBuilder
+            sbXmlCryptografado.Append(oFuncao.DecryptXML(sbXmlOriginal, System.Configuration.ConfigurationManager.AppSettings("chave")))
+            Me.TextBox2.Text = sbXmlCryptografado.ToString
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click

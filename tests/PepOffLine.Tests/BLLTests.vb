@@ -8,7 +8,7 @@ Public Class BLLTests
 
         Assert.DoesNotContain("VERSAO", cifrado)
         Assert.Equal(xml, f.DecryptXML(New Text.StringBuilder(cifrado), Chave))
-        Assert.NotEqual(xml, f.DecryptXML(New Text.StringBuilder(cifrado), "outra123"))
+        Assert.ThrowsAny(Of Exception)(Function() f.DecryptXML(New Text.StringBuilder(cifrado), "outra123"))
     End Sub
 
     Private Const Resumo As String = "<PEPOFFLINE><RESUMOCONSULTA><ID_AGENDA>1001</ID_AGENDA></RESUMOCONSULTA></PEPOFFLINE>"

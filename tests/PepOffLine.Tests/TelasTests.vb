@@ -53,6 +53,7 @@ Public Class TelasTests
         Try
             ComDialogo(Of frmLerXML)(Sub() janela.LerXMLToolStripMenuItem.PerformClick(),
                                      Sub(leitor)
+                                         Assert.Single(Responder(Sub() leitor.Button1.PerformClick()))
                                          Responder(Sub() leitor.btnCarregarXML.PerformClick(), arquivo:=Path.Combine(dados, "infosistema.xml"))
                                          Assert.Equal(Path.Combine(dados, "infosistema.xml"), leitor.TextBox1.Text)
                                          leitor.Button1.PerformClick()
