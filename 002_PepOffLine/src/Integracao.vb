@@ -214,7 +214,9 @@ Public Class Integracao
             Dim id_pessoa_temp As String = String.Empty
             Dim CodigoBarras As String = String.Empty
 
-            For Each xNodeinsereDiagnostico As XmlNode In xDoc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO")
+            ' A list taken before the loop: each uploaded entry is removed from xDoc, which would end
+            ' a walk over the live node list.
+            For Each xNodeinsereDiagnostico As XmlNode In xDoc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO").Cast(Of XmlNode).ToList()
                 If Not IsNothing(xNodeinsereDiagnostico) Then
 
                     ' Values are read by child position, not by name, so reordering or inserting
@@ -248,9 +250,9 @@ Public Class Integracao
                     xmlDiag.LoadXml(xmlDecrypto.ToString())
 
                     ' idagenda goes into the predicate unquoted, so XPath compares numerically;
-                    ' "0123" matches an ID_AGENDA of 123. If no summary matches, the pass throws
-                    ' and the remaining entries are left in the files.
-                    motivo_atend = xmlDiag.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + idagenda.ToString + "]").ChildNodes(6).InnerText
+                    ' "0123" matches an ID_AGENDA of 123. An entry without a summary has no name
+                    ' here; only its diagnosis is sent, further below.
+                    motivo_atend = xmlDiag.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + idagenda.ToString + "]")?.ChildNodes(6).InnerText
 
                     ' A purely numeric reply is the new record id. Any other reply skips the
                     ' entry, leaving it on disk, and adds its reason to the report.
@@ -274,18 +276,17 @@ Public Class Integracao
                         ' root, then persists the shortened file.
                         Dim xndSubiDiho As XmlNode = xNodeinsereDiagnostico.SelectSingleNode("/PEPOFFLINE[DIAGNOSTICO[ID_AGENDA=" + idagenda + "][ID_PESSOA=" + id_pessoa + "]]")
                         xndSubiDiho.RemoveChild(xNodeinsereDiagnostico.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" + idagenda + "][ID_PESSOA=" + id_pessoa + "]"))
-                        xDoc.Save(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") + "\diagnostico.xml")
 
                         ' The file must end up encrypted with the same key, because every read
-                        ' above decrypts it first.
+                        ' above decrypts it first; the plain XML never reaches the disk.
                         xml = New StringBuilder
-                        xml.Append(System.IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") + "\diagnostico.xml"))
+                        xml.Append(xDoc.OuterXml)
 
                         Dim xmlCrypto As StringBuilder = New StringBuilder
                         xmlCrypto.Append(func.EncryptXML(xml, ConfigurationManager.AppSettings("chave")))
 
                         ' Windows treats "/" and "\" alike, so this overwrites the same file that
-                        ' was saved above.
+                        ' was read above.
                         Dim sw As StreamWriter = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") + "/diagnostico.xml")
                         sw.Write(xmlCrypto.ToString())
                         sw.Flush()
@@ -328,10 +329,9 @@ Public Class Integracao
                             ' diagnosis entry.
                             Dim xndSubiResp As XmlNode = xmlX.SelectSingleNode("/PEPOFFLINE[RESUMOCONSULTA[ID_AGENDA=" + id_agenda_resumo.ToString + "]]")
                             xndSubiResp.RemoveChild(xndSubiResp.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + id_agenda_resumo.ToString + "]"))
-                            xmlX.Save(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") + "\resumoconsulta.xml")
 
                             xml = New StringBuilder
-                            xml.Append(System.IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") + "\resumoconsulta.xml"))
+                            xml.Append(xmlX.OuterXml)
 
                             xmlCrypto = New StringBuilder
                             xmlCrypto.Append(func.EncryptXML(xml, ConfigurationManager.AppSettings("chave")))

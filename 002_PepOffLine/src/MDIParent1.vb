@@ -130,18 +130,21 @@ Public Class MDIParent1
                 Dim strFileName As String = dial.FileName
                 infoReader = New System.IO.FileInfo(strFileName)
 
-                ' Any existing local agenda is deleted first; the chosen file's text then becomes
-                ' the new local agenda.xml.
-                If System.IO.File.Exists(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\agenda.xml") Then
-                    System.IO.File.Delete(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\agenda.xml")
-                End If
-
                 Dim sourceStream As IO.StreamReader
                 Dim destinationStream As IO.StreamWriter
                 Dim textoArquivo As New Text.StringBuilder
 
+                ' The chosen file is read, and closed, before the local agenda is touched, so one
+                ' that cannot be read leaves the local agenda as it was.
                 sourceStream = IO.File.OpenText(strFileName)
                 textoArquivo.Append(sourceStream.ReadToEnd())
+                sourceStream.Close()
+
+                ' Any existing local agenda is deleted; the chosen file's text then becomes the new
+                ' local agenda.xml.
+                If System.IO.File.Exists(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\agenda.xml") Then
+                    System.IO.File.Delete(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\agenda.xml")
+                End If
                 destinationStream = IO.File.CreateText(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\agenda.xml")
                 destinationStream.Write(textoArquivo.ToString())
                 destinationStream.Flush()
@@ -224,16 +227,17 @@ Public Class MDIParent1
 
                                     ' _blnProcesso keeps a second run from starting while one is
                                     ' active. A new Thread object is built each time, but it is
-                                    ' only started when no run is in progress.
+                                    ' only started when no run is in progress. The flags are set
+                                    ' before the start, so a run that ends at once clears them.
                                     If Not _blnProcesso Then
+                                        _blnProcesso = True
+                                        Me.isSincronizando = False
                                         _mThread.Start()
                                     End If
 
-                                    _blnProcesso = True
                                     MenuStrip.Items.Item("fmAgenda").Enabled = False
                                     MenuStrip.Items.Item("fmIntegracao").Enabled = False
                                     pnlSincronizando.Visible = True
-                                    Me.isSincronizando = False
                                     Me.Label5.Location = New Point(140, 22)
                                     Me.Label5.Text = "Aguarde ..."
 
@@ -315,6 +319,13 @@ Public Class MDIParent1
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Closing the window, also with its close button, stops the status thread as Sair does.
+    ''' </summary>
+    Private Sub MDIParent1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        clickedClose = 1
+    End Sub
+
     Sub IntegrarComPEPOnlineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles IntegrarComPEPOnlineToolStripMenuItem.Click
         Try
             ' lbStatusServ is a hidden label used as the connection flag written by
@@ -332,15 +343,17 @@ Public Class MDIParent1
                     Else
                         _mThread = New Threading.Thread(AddressOf integrar)
 
+                        ' The flags are set before the start, so a run that ends at once clears
+                        ' them.
                         If Not _blnProcesso Then
+                            _blnProcesso = True
+                            Me.isSincronizando = False
                             _mThread.Start()
                         End If
 
-                        _blnProcesso = True
                         MenuStrip.Items.Item("fmAgenda").Enabled = False
                         MenuStrip.Items.Item("fmIntegracao").Enabled = False
                         pnlSincronizando.Visible = True
-                        Me.isSincronizando = False
                         Me.Label5.Location = New Point(140, 22)
                         Me.Label5.Text = "Aguarde ..."
                         Exit Sub
@@ -486,7 +499,9 @@ Public Class MDIParent1
             Dim idPessoaPac As String = String.Empty
             Dim dtAtend As String = String.Empty
 
-            For Each row As Xml.XmlNode In DocumentXML.SelectNodes("/PEPOFFLINE/DIAGNOSTICO")
+            ' A list taken before the loop: each sent row is removed from DocumentXML, which would
+            ' end a walk over the live node list.
+            For Each row As Xml.XmlNode In DocumentXML.SelectNodes("/PEPOFFLINE/DIAGNOSTICO").Cast(Of Xml.XmlNode).ToList()
                 If Not IsNothing(row) Then
 
                     Dim cidPrincipal As String = row.Item("CIDPRINCIPAL").InnerText
@@ -514,15 +529,15 @@ Public Class MDIParent1
                     newXml = New Text.StringBuilder
                     newXml.Append(fc.DecryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
                     DocumentThreeXML.LoadXml(newXml.ToString())
-                    ' Every diagnosis needs a consultation summary with the same ID_AGENDA in
-                    ' resumoconsulta.xml. If none matches, SelectSingleNode returns Nothing and
-                    ' reading NOME_PAC throws, which ends the whole run in the Catch below. The id
-                    ' is placed in the XPath without quotes, so it is compared as a number: 123
-                    ' also matches a stored 0123.
-                    pNome = DocumentThreeXML.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]").Item("NOME_PAC").InnerText
+                    ' The patient name comes from the consultation summary with the same ID_AGENDA
+                    ' in resumoconsulta.xml; a diagnosis without one has no name. The id is placed
+                    ' in the XPath without quotes, so it is compared as a number: 123 also matches a
+                    ' stored 0123.
+                    pNome = DocumentThreeXML.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]")?.Item("NOME_PAC").InnerText
 
                     '1 - Chamada do WebService para inserir prontuário
-                    countProntuario = servicoPep.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSist, dtIni, dtFim, descPront, dtAtendPront, descrProntu)
+                    ' A record created on an earlier run, kept in ID_PRONTU_PAC, is not created again.
+                    countProntuario = If(IsNothing(row.Item("ID_PRONTU_PAC")), servicoPep.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSist, dtIni, dtFim, descPront, dtAtendPront, descrProntu), row.Item("ID_PRONTU_PAC").InnerText)
 
                     ' A reply made only of digits is the id of the record just created on the
                     ' service, and it is passed as the record id to the diagnosis and summary
@@ -533,18 +548,24 @@ Public Class MDIParent1
 
                         '2 - Chamada do WebService para inserir diagnóstico
                         Dim idProntu As Object = row.Item("ID_DIAG_CID_PRINC").InnerText
-                        countCid = servicoPep.InserirDiagPac(idProntu, _
+                        ' DIAG_ENVIADO marks a diagnosis already accepted on an earlier run.
+                        countCid = If(Not IsNothing(row.Item("DIAG_ENVIADO")), "OK", servicoPep.InserirDiagPac(idProntu, _
                                                              idEmpresaSist, _
                                                              countProntuario, _
                                                              idUsrSist, _
                                                              dtIni, _
                                                              dtAtendPront, _
                                                              "", _
-                                                             "")
+                                                             ""))
 
                         ' Any reply other than "OK" aborts the loop before this row is removed.
-                        ' Rows handled in earlier passes are already gone from the file.
-                        If countCid <> "OK" Then Throw New Exception("Erro ao incluir diagnostico")
+                        ' Rows handled in earlier passes are already gone from the file. The record
+                        ' stays on the service, so its id is kept with the row for the next run.
+                        If countCid <> "OK" Then
+                            If IsNothing(row.Item("ID_PRONTU_PAC")) Then row.AppendChild(DocumentXML.CreateElement("ID_PRONTU_PAC")).InnerText = countProntuario
+                            IO.File.WriteAllText(strPath, fc.EncryptXML(New Text.StringBuilder(DocumentXML.OuterXml), System.Configuration.ConfigurationManager.AppSettings("chave")))
+                            Throw New Exception("Erro ao incluir diagnostico")
+                        End If
 
                         arr(0) = idPessoa
                         arr(1) = idAgenda
@@ -556,13 +577,10 @@ Public Class MDIParent1
                         ' removes the first DIAGNOSTICO whose ID_AGENDA and ID_PESSOA equal this
                         ' row's.
                         nodeJustRemove.RemoveChild(row.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" & idAgenda & "][ID_PESSOA=" & idPessoa & "]"))
-                        ' EncryptXML takes text, so the trimmed document is first saved as plain
-                        ' XML, then read back as a string and encrypted over the same file. The
-                        ' file holds the encrypted form again only after the write below closes.
-                        DocumentXML.Save(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
-
+                        ' EncryptXML takes text, so the trimmed document's text is encrypted and
+                        ' written over the file; the plain XML never reaches the disk.
                         originalXml = New Text.StringBuilder
-                        originalXml.Append(IO.File.ReadAllText(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"))
+                        originalXml.Append(DocumentXML.OuterXml)
                         cripXml = New Text.StringBuilder
                         cripXml.Append(fc.EncryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
 
@@ -610,7 +628,15 @@ Public Class MDIParent1
                             ' accepted.
                             count = count + 1
 
-                            If countCid <> "OK" Then Throw New Exception("Erro ao incluir resumo")
+                            ' The diagnosis, already removed, goes back to its file marked as sent
+                            ' to this record, so a later run sends only the summary.
+                            If countCid <> "OK" Then
+                                If IsNothing(row.Item("ID_PRONTU_PAC")) Then row.AppendChild(DocumentXML.CreateElement("ID_PRONTU_PAC")).InnerText = countProntuario
+                                If IsNothing(row.Item("DIAG_ENVIADO")) Then row.AppendChild(DocumentXML.CreateElement("DIAG_ENVIADO")).InnerText = "S"
+                                DocumentXML.DocumentElement.AppendChild(row)
+                                IO.File.WriteAllText(strPath, fc.EncryptXML(New Text.StringBuilder(DocumentXML.OuterXml), System.Configuration.ConfigurationManager.AppSettings("chave")))
+                                Throw New Exception("Erro ao incluir resumo")
+                            End If
 
                             arr(0) = idPessoa
                             arr(1) = idAgenda
@@ -621,10 +647,8 @@ Public Class MDIParent1
                             ' Removes only the first RESUMOCONSULTA with this ID_AGENDA.
                             nodeJustTwoRemove.RemoveChild(nodeJustTwoRemove.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]"))
 
-                            DocumentTwoXML.Save(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml")
-
                             originalXml = New Text.StringBuilder
-                            originalXml.Append(IO.File.ReadAllText(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"))
+                            originalXml.Append(DocumentTwoXML.OuterXml)
                             cripXml = New Text.StringBuilder
                             cripXml.Append(fc.EncryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
 
@@ -866,12 +890,9 @@ Public Class MDIParent1
             newDoc.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(servDiagTer)
 
 
-            ' Same order as in integrar: saved as plain XML, read back, then encrypted over the
-            ' same file.
-            newDoc.Save(strPath)
-
+            ' Same as in integrar: the document's text is encrypted over the same file.
             originalXml = New Text.StringBuilder
-            originalXml.Append(IO.File.ReadAllText(System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\anamnese.xml"))
+            originalXml.Append(newDoc.OuterXml)
             cripXml = New Text.StringBuilder
             cripXml.Append(fc.EncryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
 

@@ -204,12 +204,13 @@ Public Class frmInicio
                     _mThread = New System.Threading.Thread(AddressOf Me.integrar)
 
                     ' _blnProcesso keeps a second integrar thread from starting while one runs.
-                    ' integrar sets it back to False on both success and failure.
+                    ' integrar sets it back to False on both success and failure, so it is set
+                    ' before the start: set after it, it would stay True behind a run that ended
+                    ' at once.
                     If Not _blnProcesso = True Then
+                        _blnProcesso = True
                         _mThread.Start()
                     End If
-                    ' Set after the start check so that later passes see the upload as running.
-                    _blnProcesso = True
                     Me.Invoke(New MethodInvoker(AddressOf verificarVersao))
                     Exit Do
                 Else
@@ -370,7 +371,9 @@ Public Class frmInicio
             Dim erro As String = String.Empty
             Dim codPessoa As String = String.Empty
 
-            For Each node As Xml.XmlNode In doc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO")
+            ' A list taken before the loop: each sent entry is removed from doc, which would end a
+            ' walk over the live node list.
+            For Each node As Xml.XmlNode In doc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO").Cast(Of Xml.XmlNode).ToList()
 
                 If Not IsNothing(node) Then
 
@@ -405,10 +408,10 @@ Public Class frmInicio
                     docResumo.LoadXml(txtXML.ToString())
 
                     ' The patient name is read before the insert so the failure branch can list
-                    ' it. If no summary has this ID_AGENDA, the lookup yields Nothing and the
-                    ' whole run ends in the outer Catch.
-                    Dim nomePac As String = docResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]").Item("NOME_PAC").InnerText
-                    idProntu = app.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSistDiag, data_ini_prontu, dash, descricao, data_fim_prontu, procedimentosDescricao)
+                    ' it. A diagnosis without a summary with this ID_AGENDA has no name to list.
+                    Dim nomePac As String = docResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]")?.Item("NOME_PAC").InnerText
+                    ' A record created on an earlier run, kept in ID_PRONTU_PAC, is not created again.
+                    idProntu = If(IsNothing(node("ID_PRONTU_PAC")), app.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSistDiag, data_ini_prontu, dash, descricao, data_fim_prontu, procedimentosDescricao), node("ID_PRONTU_PAC").InnerText)
 
                     ' The service returns the new record id as digits. Any other reply counts as a
                     ' patient not registered online: the name goes to textoFalha and the diagnosis
@@ -418,10 +421,14 @@ Public Class frmInicio
                         ' ID_DIAG_CID_PRINC is passed through unchanged as the key of the
                         ' diagnosis record.
                         chave = node("ID_DIAG_CID_PRINC").InnerText
-                        erro = app.InserirDiagPac(chave, idEmpresaSist, idProntu, idUsrSistDiag, data_ini_prontu, data_fim_prontu, "", "")
+                        ' DIAG_ENVIADO marks a diagnosis already accepted on an earlier run.
+                        erro = If(IsNothing(node("DIAG_ENVIADO")), app.InserirDiagPac(chave, idEmpresaSist, idProntu, idUsrSistDiag, data_ini_prontu, data_fim_prontu, "", ""), "OK")
                         ' A reply other than "OK" aborts the run before the local entry is
-                        ' removed.
+                        ' removed. The record stays on the service, so its id is kept with the
+                        ' entry for the next run.
                         If Not erro = "OK" Then
+                            If IsNothing(node("ID_PRONTU_PAC")) Then node.AppendChild(doc.CreateElement("ID_PRONTU_PAC")).InnerText = idProntu
+                            IO.File.WriteAllText(xml, bll_funcao.EncryptXML(New System.Text.StringBuilder(doc.OuterXml), ConfigurationManager.AppSettings("chave")))
                             Throw New Exception("Erro ao incluir diagnostico.")
                         End If
 
@@ -429,16 +436,15 @@ Public Class frmInicio
                         vetor(1) = idAgenda
                         listaTxt.Add(vetor)
 
-                        ' Removes the sent diagnosis from the in-memory document and saves it as
-                        ' plain XML, then re-reads that text, encrypts it and overwrites the same
-                        ' file. The entry is deleted locally only after both the record and the
-                        ' diagnosis inserts have returned.
+                        ' Removes the sent diagnosis from the in-memory document, encrypts its text
+                        ' and overwrites the file; the plain XML never reaches the disk. The entry
+                        ' is deleted locally only after both the record and the diagnosis inserts
+                        ' have returned.
                         Dim noApagar As Xml.XmlNode = node.SelectSingleNode("/PEPOFFLINE[DIAGNOSTICO[ID_AGENDA=" + idAgenda + "][ID_PESSOA=" & idPessoa & "]]")
                         noApagar.RemoveChild(node.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" + idAgenda + "][ID_PESSOA=" & idPessoa & "]"))
-                        doc.Save(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
 
                         txtCrypt = New System.Text.StringBuilder
-                        txtCrypt.Append(IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"))
+                        txtCrypt.Append(doc.OuterXml)
 
                         Dim txtXML2x As New System.Text.StringBuilder
                         txtXML2x.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
@@ -482,7 +488,13 @@ Public Class frmInicio
                             ' message: 0, 1 or more than 1.
                             cont = cont + 1
 
+                            ' The diagnosis, already removed, goes back to its file marked as sent
+                            ' to this record, so a later run sends only the summary.
                             If Not erro = "OK" Then
+                                If IsNothing(node("ID_PRONTU_PAC")) Then node.AppendChild(doc.CreateElement("ID_PRONTU_PAC")).InnerText = idProntu
+                                If IsNothing(node("DIAG_ENVIADO")) Then node.AppendChild(doc.CreateElement("DIAG_ENVIADO")).InnerText = "S"
+                                doc.DocumentElement.AppendChild(node)
+                                IO.File.WriteAllText(xml, bll_funcao.EncryptXML(New System.Text.StringBuilder(doc.OuterXml), ConfigurationManager.AppSettings("chave")))
                                 Throw New Exception("Erro ao incluir resumo")
                             End If
 
@@ -494,10 +506,9 @@ Public Class frmInicio
                             ' diagnosis. This happens only after InserirRespPac returned "OK".
                             Dim noApagarResumo As Xml.XmlNode = docResumo.SelectSingleNode("/PEPOFFLINE[RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]]")
                             noApagarResumo.RemoveChild(noApagarResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]"))
-                            docResumo.Save(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml")
 
                             txtCrypt = New System.Text.StringBuilder
-                            txtCrypt.Append(IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"))
+                            txtCrypt.Append(docResumo.OuterXml)
 
                             Dim txtXML2xSumario As New System.Text.StringBuilder
                             txtXML2xSumario.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
@@ -547,13 +558,25 @@ Public Class frmInicio
                       End Sub)
         Catch ex As Exception
             _blnProcesso = False
-            ' On any failure the flag is cleared so the next sync can start. The menus disabled in
-            ' StatusServidor stay disabled.
+            ' On any failure the flags are cleared so the next sync can start, and the menus
+            ' disabled in StatusServidor are enabled again.
             Me.Invoke(Sub()
                           pnlSincronizando.Visible = False
+                          isSincronizando = False
+                          My.Forms.MDIParent1.MenuStrip.Items.Item("fmAgenda").Enabled = True
+                          My.Forms.MDIParent1.MenuStrip.Items.Item("fmIntegracao").Enabled = True
+                          My.Forms.MDIParent1.MenuStrip.Items.Item("fmUsuario").Enabled = True
                           MessageBox.Show(ex.Message, "ALERTA", MessageBoxButtons.OK, MessageBoxIcon.Error)
                       End Sub)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Closing this window, also with the main window, stops the status thread as Sair does: the
+    ''' Integracao profile's thread would otherwise keep waiting for a connection.
+    ''' </summary>
+    Private Sub frmInicio_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        clickedClose = 1
     End Sub
 
     ''' <summary>

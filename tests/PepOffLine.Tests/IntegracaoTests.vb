@@ -72,17 +72,36 @@ Public Class IntegracaoTests
     End Sub
 
     <Fact>
-    Public Sub Diagnostico_sem_resumo_interrompe_com_os_arquivos_intactos()
+    Public Sub Diagnostico_sem_resumo_e_enviado_sem_interromper_os_seguintes()
         Dim dados As String = NovaPasta()
         Entrar("Medico")
         Pendentes(dados, Diagnostico("1002", "9002") & Diagnostico("1001", "9001"), Resumo("1001", "9001", "JOSE DA SILVA"))
         Dim janela As MDIParent1 = JanelaConectada()
         Try
-            Assert.Equal(2, IntegrarPeloMenu(janela).Count)
+            Assert.Equal("Integração realizada com sucesso, 1 registro cadastrado.", IntegrarPeloMenu(janela)(1))
         Finally
             Fechar(janela)
         End Try
-        Assert.Equal(2, Contar(dados, "diagnostico.xml"))
+        Assert.Equal(0, Contar(dados, "diagnostico.xml"))
+        Assert.Equal(0, Contar(dados, "resumoconsulta.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub Envio_retomado_manda_so_o_resumo_ao_prontuario_ja_criado_e_guarda_o_que_falhou()
+        Dim dados As String = NovaPasta()
+        Entrar("Medico")
+        ' As a run whose summary was refused leaves it: the diagnosis back in the file, with the
+        ' record it was sent to. The stand-in does not know record 1, so the summary fails again.
+        Pendentes(dados, Diagnostico("1001", "9001").Replace("</DIAGNOSTICO>", "<ID_PRONTU_PAC>1</ID_PRONTU_PAC><DIAG_ENVIADO>S</DIAG_ENVIADO></DIAGNOSTICO>"), Resumo("1001", "9001", "JOSE DA SILVA"))
+        Dim janela As MDIParent1 = JanelaConectada()
+        Try
+            Assert.Equal("Erro ao incluir resumo", IntegrarPeloMenu(janela)(1))
+        Finally
+            Fechar(janela)
+        End Try
+        Dim pendente As XmlNode = Ler(dados, "diagnostico.xml").SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=1001]")
+        Assert.Equal("1", pendente("ID_PRONTU_PAC").InnerText)
+        Assert.Equal("S", pendente("DIAG_ENVIADO").InnerText)
         Assert.Equal(1, Contar(dados, "resumoconsulta.xml"))
     End Sub
 
@@ -130,6 +149,34 @@ Public Class IntegracaoTests
         End Try
         Assert.Equal(0, Contar(dados, "diagnostico.xml"))
         Assert.Equal(1, Ler(dados, "anamnese.xml").SelectNodes("/PEPOFFLINE/ANAMNESE/HISTCONSULTA[ID_PESSOA=9002]").Count)
+    End Sub
+
+    <Fact>
+    Public Sub Inicio_envia_diagnostico_sem_resumo_e_os_seguintes()
+        Dim dados As String = NovaPasta()
+        Pendentes(dados, Diagnostico("1002", "9002") & Diagnostico("1001", "9001"), Resumo("1001", "9001", "JOSE DA SILVA"))
+        Dim janela As MDIParent1 = AbrirJanela()
+        Try
+            Assert.Equal({"Integração realizada com sucesso, 1 registro cadastrado."}, Entrar(janela, "MEDICO", "MED123", 1))
+        Finally
+            Fechar(janela)
+        End Try
+        Assert.Equal(0, Contar(dados, "diagnostico.xml"))
+        Assert.Equal(0, Contar(dados, "resumoconsulta.xml"))
+    End Sub
+
+    <Fact>
+    Public Sub Inicio_devolve_os_menus_quando_o_envio_falha()
+        Dim dados As String = NovaPasta()
+        Pendentes(dados, Diagnostico("1002", "9002"), "")
+        Dim janela As MDIParent1 = AbrirJanela()
+        Try
+            Assert.Equal({"Nenhuma anamnese foi cadastrada"}, Entrar(janela, "MEDICO", "MED123", 1))
+            Assert.True(Esperar(Function() janela.MenuStrip.Items("fmAgenda").Enabled))
+            Assert.False(janela.MdiChildren.OfType(Of frmInicio).Single().isSincronizando)
+        Finally
+            Fechar(janela)
+        End Try
     End Sub
 
     <Fact>
@@ -187,6 +234,19 @@ Public Class IntegracaoTests
             Assert.Equal({"Sem conexão no momento, aguarde o retorno de sua conexão"}, Responder(Sub() janela.IntegrarComPEPOnlineToolStripMenuItem.PerformClick()))
         Finally
             Global.PepOffLine.My.MySettings.Default(Servico) = endereco
+            Fechar(janela)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Fechar_a_janela_encerra_a_verificacao_do_servidor()
+        NovaPasta()
+        Entrar("Medico")
+        Dim janela As MDIParent1 = JanelaConectada()
+        Try
+            janela.Close()
+            Assert.True(Esperar(Function() Not janela._mThreadStatusServidor.IsAlive))
+        Finally
             Fechar(janela)
         End Try
     End Sub
