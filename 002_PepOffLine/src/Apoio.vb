@@ -45,10 +45,11 @@ Public Class Apoio
 
     Public Shared Sub HabilitaObjeto(ByVal ParentControm As Control)
         For Each objeto As Control In ParentControm.Controls
-            ' A disabled control is enabled but its children are not visited.
+            ' A disabled control is enabled, and its children are visited too.
             If Not objeto.Enabled Then
                 objeto.Enabled = True
-            ElseIf objeto.Controls.Count > 0 Then
+            End If
+            If objeto.Controls.Count > 0 Then
                 HabilitaObjeto(objeto)
             End If
         Next

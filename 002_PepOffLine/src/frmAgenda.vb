@@ -502,12 +502,10 @@ Public Class frmAgenda
                     If Not IsNothing(node) Then
                         node.SelectSingleNode("./NOME_PAC").InnerText = valueCell
 
-                        ' Save writes plain XML to the file. It is then read back as text,
-                        ' encrypted, and the same file is overwritten with the result, so the two
-                        ' writes must stay in this order.
-                        docXML.Save(Environment.GetEnvironmentVariable("LocalAppData") + ConfigurationManager.AppSettings("pathXML") + "\horariovago.xml")
+                        ' The document's text is encrypted and the file is overwritten with the
+                        ' result; the plain XML never reaches the disk.
                         xmlEncrypted = New StringBuilder
-                        xmlEncrypted.Append(File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") + ConfigurationManager.AppSettings("pathXML") + "\horariovago.xml"))
+                        xmlEncrypted.Append(docXML.OuterXml)
 
                         Dim xmlEncriptado As New StringBuilder
                         xmlEncriptado.Append(bll.EncryptXML(xmlEncrypted, ConfigurationManager.AppSettings("chave")))
@@ -612,7 +610,7 @@ Public Class frmAgenda
 
     Private Sub dgvAgenda_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvAgenda.Sorted
         Try
-            formatarRowGrid(dgvAgenda, 5)
+            formatarRowGrid(dgvAgenda, 6)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -620,7 +618,7 @@ Public Class frmAgenda
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         Try
-            formatarRowGrid(dgvAgenda, 5)
+            formatarRowGrid(dgvAgenda, 6)
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -331,9 +331,10 @@ Public Class frmDiagnostico
     End Sub
 
     ''' <summary>
-    ''' Disables the inputs and runs concluirDiagnostico on a new thread. blnProcesso stops a second
-    ''' thread from starting while a save is running. concluirDiagnostico clears the flag and
-    ''' re-enables the controls on both its success and failure paths.
+    ''' Disables the inputs and starts a new thread that hands concluirDiagnostico to the window's
+    ''' own thread, since it reads and changes the controls. blnProcesso stops a second thread from
+    ''' starting while a save is running. concluirDiagnostico clears the flag and re-enables the
+    ''' controls on both its success and failure paths.
     ''' </summary>
     Private Sub btnConcluir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConcluir.Click
         Try
@@ -343,7 +344,7 @@ Public Class frmDiagnostico
             dgvDiag.Enabled = False
             pnlGroupButtons.Enabled = False
 
-            mThread = New System.Threading.Thread(AddressOf concluirDiagnostico)
+            mThread = New System.Threading.Thread(Sub() Me.Invoke(New MethodInvoker(AddressOf concluirDiagnostico)))
 
             If blnProcesso = False Then
                 mThread.Start()
@@ -472,19 +473,18 @@ Public Class frmDiagnostico
                         node.SelectSingleNode("./ID_DIAG_CID_SEC").InnerText = ""
                     End If
 
-                    ' EncryptXML takes text, so the document is saved to the path, read back as
-                    ' text, and the same file is overwritten with the encrypted result. Readers
-                    ' always decrypt before LoadXml, so this last overwrite must not be skipped.
-                    doc.Save(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
+                    ' EncryptXML takes text, so the document's text is encrypted and the file is
+                    ' overwritten with the result; the plain XML never reaches the disk. Readers
+                    ' always decrypt before LoadXml.
 
                     '####CRIPTOGRAFIA####
                     Dim txtEncrypt2 As New StringBuilder
-                    txtEncrypt2.Append(System.IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"))
+                    txtEncrypt2.Append(doc.OuterXml)
                     Dim txt2 As New StringBuilder
                     txt2.Append(f.EncryptXML(txtEncrypt2, ConfigurationManager.AppSettings("chave")))
                     Dim arquivo2 As StreamWriter
-                    ' The forward slash reaches the same file as the backslash path used by
-                    ' doc.Save, because Windows accepts both separators.
+                    ' The forward slash reaches the same file as the backslash path read above,
+                    ' because Windows accepts both separators.
                     arquivo2 = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
                     arquivo2.Write(txt2.ToString)
                     arquivo2.Flush()
@@ -594,11 +594,10 @@ Public Class frmDiagnostico
                     elem.AppendChild(idEmpresaSistVal)
                     elem.AppendChild(idUsuarioSistVal)
                     doc.SelectSingleNode("/PEPOFFLINE").AppendChild(elem)
-                    doc.Save(strXmlFilePath)
 
                     '####CRIPTOGRAFIA####
                     Dim txtEncrypt2 As New StringBuilder
-                    txtEncrypt2.Append(System.IO.File.ReadAllText(strXmlFilePath))
+                    txtEncrypt2.Append(doc.OuterXml)
                     Dim txt2 As New StringBuilder
                     txt2.Append(f.EncryptXML(txtEncrypt2, ConfigurationManager.AppSettings("chave")))
                     Dim arquivo2 As StreamWriter
@@ -614,9 +613,10 @@ Public Class frmDiagnostico
                 'REALIZA A GRAVAÇÃO DO ARQUIVO XML
 
                 Dim txtWriter As New XmlDocument
-                ' First record for any appointment: the root and one DIAGNOSTICO are written
-                ' directly in UTF-8, then encrypted in the same way as the other paths.
-                Dim strNome As XmlTextWriter = New XmlTextWriter(strXmlFilePath, System.Text.Encoding.UTF8)
+                ' First record for any appointment: the root and one DIAGNOSTICO are written in
+                ' UTF-8 to memory, then encrypted into the file in the same way as the other paths.
+                Dim textoXml As New MemoryStream
+                Dim strNome As XmlTextWriter = New XmlTextWriter(textoXml, New System.Text.UTF8Encoding(False))
                 strNome.WriteStartDocument()
                 strNome.WriteStartElement("PEPOFFLINE")
                 strNome.WriteStartElement("DIAGNOSTICO")
@@ -659,7 +659,7 @@ Public Class frmDiagnostico
                 strNome.Close()
                 Dim f As New BLL.Funcao
                 Dim txtEncrypt2 As New StringBuilder
-                txtEncrypt2.Append(System.IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"))
+                txtEncrypt2.Append(System.Text.Encoding.UTF8.GetString(textoXml.ToArray()))
                 Dim txt2 As New StringBuilder
                 txt2.Append(f.EncryptXML(txtEncrypt2, ConfigurationManager.AppSettings("chave")))
                 Dim arquivo2 As StreamWriter
@@ -988,11 +988,9 @@ Public Class frmDiagnostico
                         nodeDiagnostico = NodeToDelete.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" & _idAgenda.ToString & "]")
                         NodeToDelete.RemoveChild(nodeDiagnostico)
 
-                        doc.Save(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
-
                         '####CRIPTOGRAFIA####
                         Dim txtEncrypt2 As New StringBuilder
-                        txtEncrypt2.Append(System.IO.File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"))
+                        txtEncrypt2.Append(doc.OuterXml)
                         Dim txt2 As New StringBuilder
                         txt2.Append(f.EncryptXML(txtEncrypt2, ConfigurationManager.AppSettings("chave")))
                         Dim arquivo2 As StreamWriter

@@ -19,6 +19,10 @@ Public Class frmTodasConsultas
     Private _idProntuPac As String
     Private _dataAtendimento As String
     Private _paciente As String
+    ''' <summary>
+    ''' Where in RichTextBox1's text the next printed page starts.
+    ''' </summary>
+    Private _inicioImpressao As Integer
 #End Region
 
 #Region "Propriedades"
@@ -193,9 +197,8 @@ Public Class frmTodasConsultas
                             Dim razaoSocialNode = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Item(razaoAtual)
 
                             If Not IsNothing(razaoSocialNode) Then
-                                ' This sits inside the question loop, so the category heading is
-                                ' written before each question of the category.
-                                If resAnamneseCapa.Item("CATEGORIA").InnerText <> "" Then
+                                ' The category heading is written once, before its first question.
+                                If razaoAtual = 0 And resAnamneseCapa.Item("CATEGORIA").InnerText <> "" Then
                                     s.Append(vbCr & resAnamneseCapa.Item("CATEGORIA").InnerText)
                                     s.Append(ControlChars.Cr)
                                 End If
@@ -448,10 +451,12 @@ Public Class frmTodasConsultas
 
                 Next
 
+                ' The anamnese and the prescription below keep to rows of perfil.idUsrSist, in the
+                ' count and in the rows read alike.
                 Dim temAnamnese As Boolean = True
                 For paciente As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "]" & _
                                                                             "[ID_USR_SIST=" & perfil.idUsrSist & "]").Count - 1
-                    Dim resAnamneseCapa = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "]").Item(paciente)
+                    Dim resAnamneseCapa = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "]").Item(paciente)
 
                     If Not IsNothing(resAnamneseCapa) Then
                         If temAnamnese Then
@@ -466,8 +471,8 @@ Public Class frmTodasConsultas
                             s.Append(vbCrLf)
                         End If
 
-                        For razaoAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
-                            Dim razaoSocialNode = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Item(razaoAtual)
+                        For razaoAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
+                            Dim razaoSocialNode = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Item(razaoAtual)
 
                             If Not IsNothing(razaoSocialNode) Then
                                 Dim textoPadradoModelar As New StringBuilder
@@ -480,7 +485,7 @@ Public Class frmTodasConsultas
                             End If
                         Next
                         ' Same skip as in the full history: rows of one category must be adjacent.
-                        paciente = paciente + xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
+                        paciente = paciente + xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
                     End If
                 Next
 
@@ -518,13 +523,13 @@ Public Class frmTodasConsultas
                 Dim temPresc As Boolean = True
                 For itemAtt As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "]" & _
                                                                        "[ID_USR_SIST=" & perfil.idUsrSist & "]").Count - 1
-                    Dim itemAt = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "]").Item(itemAtt)
+                    Dim itemAt = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "]").Item(itemAtt)
 
                     s.Append(vbCrLf & itemAt.Item("TIPO").InnerText)
 
                     If itemAt.Item("IDTIPOITEM").InnerText <> "" Then
-                        For itemTipoAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "][IDTIPOITEM=" & itemAt.Item("IDTIPOITEM").InnerText & "]").Count - 1
-                            Dim itemTipo = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "][IDTIPOITEM=" & itemAt.Item("IDTIPOITEM").InnerText & "]").Item(itemTipoAtual)
+                        For itemTipoAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][IDTIPOITEM=" & itemAt.Item("IDTIPOITEM").InnerText & "]").Count - 1
+                            Dim itemTipo = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][IDTIPOITEM=" & itemAt.Item("IDTIPOITEM").InnerText & "]").Item(itemTipoAtual)
 
                             If Not IsNothing(itemTipo) Then
                                 If temPresc Then
@@ -549,7 +554,7 @@ Public Class frmTodasConsultas
 
                         Next
 
-                        itemAtt = itemAtt + xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "][IDTIPOITEM=" & itemAt.Item("IDTIPOITEM").InnerText & "]").Count - 1
+                        itemAtt = itemAtt + xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RETORNO[ID_PROD_MED_PRESCRICAO=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][IDTIPOITEM=" & itemAt.Item("IDTIPOITEM").InnerText & "]").Count - 1
 
                     End If
 
@@ -652,8 +657,10 @@ Public Class frmTodasConsultas
             ' The dialog must hold the document so the printer chosen is applied to
             ' PrintDocument1.
             PrintDialog1.Document = PrintDocument1
-            PrintDialog1.ShowDialog()
-            PrintDialog1.Document.Print()
+            If PrintDialog1.ShowDialog() = DialogResult.OK Then
+                _inicioImpressao = 0
+                PrintDialog1.Document.Print()
+            End If
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -663,10 +670,15 @@ Public Class frmTodasConsultas
     'imprimir 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Try
-            ' Draws the plain Text in one call at 50,50 with the box's 8.25 pt font, so colours
-            ' and larger headings are not printed. HasMorePages is left false, so printing stops
-            ' after this page and text below its edge is not printed.
-            e.Graphics.DrawString(RichTextBox1.Text, RichTextBox1.Font, Brushes.Black, 50, 50)
+            ' Draws the plain Text from 50,50 with the box's 8.25 pt font, so colours and larger
+            ' headings are not printed. What does not fit on this page goes on the next one.
+            Dim area As New RectangleF(50, 50, e.PageBounds.Width - 100, e.PageBounds.Height - 100)
+            Dim texto As String = RichTextBox1.Text.Substring(_inicioImpressao)
+            Dim caracteres, linhas As Integer
+            e.Graphics.MeasureString(texto, RichTextBox1.Font, area.Size, StringFormat.GenericDefault, caracteres, linhas)
+            e.Graphics.DrawString(texto.Substring(0, caracteres), RichTextBox1.Font, Brushes.Black, area)
+            _inicioImpressao += caracteres
+            e.HasMorePages = _inicioImpressao < RichTextBox1.Text.Length
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -92,7 +92,8 @@ Public Module Ambiente
     ''' <summary>
     ''' Runs acao while a timer answers every message box it opens, also those of worker threads,
     ''' until esperadas boxes were seen: each text is collected and the answers are given in turn
-    ''' (Yes once they run out). A file dialog is answered with arquivo, typed in and confirmed.
+    ''' (Yes once they run out). A print dialog takes the next answer too (OK once they run out); a
+    ''' file dialog is answered with arquivo, typed in and confirmed.
     ''' </summary>
     Public Function Responder(ByVal acao As Action, Optional ByVal esperadas As Integer = 0, Optional ByVal respostas As DialogResult() = Nothing, Optional ByVal arquivo As String = Nothing) As List(Of String)
         Const Privado As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
@@ -107,6 +108,8 @@ Public Module Ambiente
                                          If campo.DeclaringType.IsInstanceOfType(form) AndAlso form.DialogResult = DialogResult.None Then
                                              textos.Add(CStr(campo.GetValue(form)))
                                              form.DialogResult = If(fila.Count > 0, fila.Dequeue(), DialogResult.Yes)
+                                         ElseIf dono.DeclaringType.IsInstanceOfType(form) AndAlso TypeOf dono.GetValue(form) Is PrintDialog Then
+                                             If form.DialogResult = DialogResult.None Then form.DialogResult = If(fila.Count > 0, fila.Dequeue(), DialogResult.OK)
                                          ElseIf arquivo IsNot Nothing AndAlso dono.DeclaringType.IsInstanceOfType(form) Then
                                              Dim dialogo As Object = dono.GetValue(form)
                                              CType(GetType(FileDialog).GetField("fileNameComboBox", Privado).GetValue(dialogo), ComboBox).Text = arquivo

@@ -89,8 +89,11 @@ Public Class ConsultaTests
         Entrar("Medico")
         Gravar(dados, "resumoconsulta.xml", ResumoDe1001)
         Dim frm As frmDiagnostico = AbrirDiagnostico()
+        Dim linhas As New List(Of Integer)
+        AddHandler frm.TextBox1.TextChanged, Sub() linhas.Add(Threading.Thread.CurrentThread.ManagedThreadId)
         Try
             Assert.Equal({"Diagnóstico cadastrado com sucesso"}, Concluir(frm, "J00"))
+            Assert.Equal({Threading.Thread.CurrentThread.ManagedThreadId}, linhas.Distinct())
             Dim diagnostico As XmlNode = Ler(dados, "diagnostico.xml").SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=1001]")
             Assert.Equal({"ID", "ID_AGENDA", "ID_PESSOA", "DESCRICAO", "CIDPRINCIPAL", "CIDSECUNDARIO", "CIDPRINCIPALDESC", "CIDSECUNDARIODESC", "DATA_INI_PRONTU", "DATA_FIM_PRONTU", "ID_DIAG_CID_PRINC", "ID_DIAG_CID_SEC", "ID_INSTAL", "ID_PRESTADOR", "ID_EMPRESA_SIST", "ID_USR_SIST"}, diagnostico.ChildNodes.Cast(Of XmlNode).Select(Function(n) n.Name))
             Assert.Equal("NASOFARINGITE AGUDA", diagnostico("CIDPRINCIPALDESC").InnerText)
@@ -206,8 +209,16 @@ Public Class ConsultaTests
 
     <Fact>
     Public Sub Ficha_do_paciente_lista_o_historico_e_abre_os_relatorios()
-        NovaPasta()
+        Dim dados As String = NovaPasta()
         Entrar("Medico")
+        ' Another user's anamnese and prescription rows for the first consultation, ahead of the
+        ' user's own: the single consultation report leaves them out.
+        Dim historico As XmlDocument = Ler(dados, "anamnese.xml")
+        Dim outros As XmlDocumentFragment = historico.CreateDocumentFragment()
+        outros.InnerXml = "<RESANAMNESE><ID_PESSOA>9001</ID_PESSOA><DESCR_QUESTAO>Alergias: </DESCR_QUESTAO><VLR_INIC></VLR_INIC><DESCR>DIPIRONA</DESCR><ID_PRONTU_PAC>7001</ID_PRONTU_PAC><CATEGORIA>ANAMNESE</CATEGORIA><ID_USR_SIST>502</ID_USR_SIST></RESANAMNESE>" &
+            "<RETORNO><ID_PESSOA>9001</ID_PESSOA><TIPO>RECEITA</TIPO><DESCR>Uso oral</DESCR><NOME_ITEM>AMOXICILINA 500MG</NOME_ITEM><IDTIPOITEM>1</IDTIPOITEM><POSOLOGIA>1 cápsula de 8 em 8 horas</POSOLOGIA><OBS></OBS><ID_PROD_MED_PRESCRICAO>7001</ID_PROD_MED_PRESCRICAO><ID_USR_SIST>502</ID_USR_SIST></RETORNO>"
+        historico.SelectSingleNode("/PEPOFFLINE/ANAMNESE").PrependChild(outros)
+        Gravar(dados, "anamnese.xml", historico.OuterXml)
         Dim frm As New frmAnamnese With {.idPessoa = "9001", .paciente = "JOSE DA SILVA"}
         Try
             frm.Show()
@@ -221,6 +232,8 @@ Public Class ConsultaTests
                                                  Assert.Contains("PARACETAMOL 750MG", relatorio.RichTextBox1.Text)
                                                  Assert.Contains("HEMOGRAMA COMPLETO", relatorio.RichTextBox1.Text)
                                                  Assert.DoesNotContain("LOSARTANA", relatorio.RichTextBox1.Text)
+                                                 Assert.DoesNotContain("AMOXICILINA", relatorio.RichTextBox1.Text)
+                                                 Assert.DoesNotContain("DIPIRONA", relatorio.RichTextBox1.Text)
                                              End Sub)
             ComDialogo(Of frmTodasConsultas)(Sub() frm.btnTodasConsultas.PerformClick(),
                                              Sub(relatorio)
@@ -231,6 +244,33 @@ Public Class ConsultaTests
                                              End Sub)
         Finally
             frm.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Imprimir_respeita_o_cancelar_e_segue_nas_paginas_seguintes()
+        NovaPasta()
+        Entrar("Medico")
+        Dim relatorio As New frmTodasConsultas With {.idPessoa = "9001", .paciente = "JOSE DA SILVA"}
+        Try
+            relatorio.Show()
+            Assert.Empty(Responder(Sub() relatorio.btnImprimir.PerformClick(), respostas:={DialogResult.Cancel}))
+
+            ' A history of about five letter pages, printed as the print controller does: pages are
+            ' asked for while HasMorePages is set.
+            relatorio.RichTextBox1.Text = String.Join(vbLf, Enumerable.Repeat(relatorio.RichTextBox1.Text, 8))
+            Dim paginas As Integer = 0
+            Using folha As New Bitmap(850, 1100), g As Graphics = Graphics.FromImage(folha)
+                Dim pagina As Printing.PrintPageEventArgs
+                Do
+                    pagina = New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+                    GetType(Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(relatorio.PrintDocument1, {pagina})
+                    paginas += 1
+                Loop While pagina.HasMorePages AndAlso paginas < 20
+            End Using
+            Assert.InRange(paginas, 2, 19)
+        Finally
+            relatorio.Dispose()
         End Try
     End Sub
 
