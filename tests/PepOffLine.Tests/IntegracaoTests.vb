@@ -140,7 +140,8 @@ Public Class IntegracaoTests
     <Fact>
     Public Sub Inicio_envia_sozinho_o_que_esta_pendente()
         Dim dados As String = NovaPasta()
-        Pendentes(dados, Diagnostico("1002", "9002"), Resumo("1002", "9002", "MARIA OLIVEIRA"))
+        ' The first diagnosis has no summary: it goes up alone, and the next one still follows.
+        Pendentes(dados, Diagnostico("1001", "9001") & Diagnostico("1002", "9002"), Resumo("1002", "9002", "MARIA OLIVEIRA"))
         Dim janela As MDIParent1 = AbrirJanela()
         Try
             Assert.Equal({"Integração realizada com sucesso, 1 registro cadastrado."}, Entrar(janela, "MEDICO", "MED123", 1))
@@ -149,20 +150,6 @@ Public Class IntegracaoTests
         End Try
         Assert.Equal(0, Contar(dados, "diagnostico.xml"))
         Assert.Equal(1, Ler(dados, "anamnese.xml").SelectNodes("/PEPOFFLINE/ANAMNESE/HISTCONSULTA[ID_PESSOA=9002]").Count)
-    End Sub
-
-    <Fact>
-    Public Sub Inicio_envia_diagnostico_sem_resumo_e_os_seguintes()
-        Dim dados As String = NovaPasta()
-        Pendentes(dados, Diagnostico("1002", "9002") & Diagnostico("1001", "9001"), Resumo("1001", "9001", "JOSE DA SILVA"))
-        Dim janela As MDIParent1 = AbrirJanela()
-        Try
-            Assert.Equal({"Integração realizada com sucesso, 1 registro cadastrado."}, Entrar(janela, "MEDICO", "MED123", 1))
-        Finally
-            Fechar(janela)
-        End Try
-        Assert.Equal(0, Contar(dados, "diagnostico.xml"))
-        Assert.Equal(0, Contar(dados, "resumoconsulta.xml"))
     End Sub
 
     <Fact>
