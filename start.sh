@@ -6,11 +6,11 @@
 set -e
 here="$(cd "$(dirname "$0")" && pwd)"
 dotnet build -c Release -v q --nologo "$here/PepOffLine.sln" >/dev/null
-app="$here/002_PepOffLine/src/bin/Release/net48"
+app="$here/PepOffLine/bin/Release/net48"
 export MONO_IOMAP=all LANG=pt_BR.UTF-8 LocalAppData="${LocalAppData:-$HOME/.pepoffline}"
 if [ ! -d "$LocalAppData/PepOffLine/XML" ]; then
     mkdir -p "$LocalAppData/PepOffLine/XML"
-    cp "$here"/002_PepOffLine/src/Dados/*.xml "$LocalAppData/PepOffLine/XML/"
+    cp "$here"/PepOffLine/Dados/*.xml "$LocalAppData/PepOffLine/XML/"
 fi
 if ! (exec 3<>/dev/tcp/127.0.0.1/18080) 2>/dev/null; then
     mono "$here/stubs/WsStandIn/bin/Release/net48/WsStandIn.exe" >> "$LocalAppData/ws-standin.log" 2>&1 &
