@@ -105,7 +105,7 @@ Public Class Integracao
 
         Try
             Dim xmlAuth As PepOffLine.WsPepOffline.AuthHeader
-            Dim xmlPathDiagnostico, usuario, senha, mensagem As String
+            Dim xmlPathDiagnostico, usuario, sistema, chave_acesso As String
             Dim func As Funcao = New Funcao
             Dim xml As StringBuilder = New StringBuilder
             Dim xmlDecrypto As StringBuilder = New StringBuilder
@@ -117,9 +117,9 @@ Public Class Integracao
             xmlPathDiagnostico = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") + "\diagnostico.xml"
             Dim pathResumo = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") + "\resumoconsulta.xml"
 
-            Dim xDoc As XmlDocument = New XmlDocument()
-            Dim xmlX As XmlDocument = New XmlDocument
-            Dim xmlDiag As XmlDocument = New XmlDocument
+            Dim xmlDiagnostico As XmlDocument = New XmlDocument()
+            Dim xmlResumo As XmlDocument = New XmlDocument
+            Dim xmlResumoPaciente As XmlDocument = New XmlDocument
 
             ' The combined check must come first, so that having neither file gives the "nothing
             ' to import" message rather than the diagnosis one.
@@ -137,16 +137,16 @@ Public Class Integracao
             ' Both files are known to exist here, so this block always runs.
             If System.IO.File.Exists(xmlPathDiagnostico) Or System.IO.File.Exists(pathResumo) Then
                 If System.IO.File.Exists(xmlPathDiagnostico) Then
-                    xDoc = New XmlDocument()
+                    xmlDiagnostico = New XmlDocument()
                     func = New Funcao
                     xml = New System.Text.StringBuilder
                     xml.Append(System.IO.File.ReadAllText(xmlPathDiagnostico))
                     xmlDecrypto = New System.Text.StringBuilder
                     xmlDecrypto.Append(func.DecryptXML(xml, ConfigurationManager.AppSettings("chave")))
-                    xDoc.LoadXml(xmlDecrypto.ToString())
+                    xmlDiagnostico.LoadXml(xmlDecrypto.ToString())
                     ' A file without a PEPOFFLINE root leaves diag as Nothing and ends in the
                     ' catch with the runtime's message.
-                    Dim diag As XmlNode = xDoc.SelectSingleNode("/PEPOFFLINE")
+                    Dim diag As XmlNode = xmlDiagnostico.SelectSingleNode("/PEPOFFLINE")
 
                     If diag.ChildNodes.Count = 0 Then
                         Throw New Exception("Não há informações para serem importadas para o PEP-Online")
@@ -158,14 +158,14 @@ Public Class Integracao
                 End If
 
                 If System.IO.File.Exists(pathResumo) Then
-                    xmlX = New XmlDocument()
+                    xmlResumo = New XmlDocument()
                     func = New Funcao
                     xml = New System.Text.StringBuilder
                     xml.Append(System.IO.File.ReadAllText(pathResumo))
                     xmlDecrypto = New System.Text.StringBuilder
                     xmlDecrypto.Append(func.DecryptXML(xml, ConfigurationManager.AppSettings("chave")))
-                    xmlX.LoadXml(xmlDecrypto.ToString())
-                    Dim resumoX As XmlNode = xmlX.SelectSingleNode("/PEPOFFLINE")
+                    xmlResumo.LoadXml(xmlDecrypto.ToString())
+                    Dim resumoX As XmlNode = xmlResumo.SelectSingleNode("/PEPOFFLINE")
 
                     ' An empty summary file stops the run before any authentication or upload.
                     If resumoX.ChildNodes.Count = 0 Then
@@ -180,66 +180,66 @@ Public Class Integracao
             Dim wsUniAcesso As PepOffLine.WsUniAcesso.Service = New PepOffLine.WsUniAcesso.Service
 
             xmlAuth = New PepOffLine.WsPepOffline.AuthHeader
-            senha = ConfigurationManager.AppSettings("SISTEMA")
+            sistema = ConfigurationManager.AppSettings("SISTEMA")
             usuario = perfil.idUsrSist
             Dim acesso = "<ACCESS_KEY>"
             Dim metodo = "<ACCESS_METHOD>"
             ' The access key returned here becomes the header password, and every call on ws
             ' carries it.
-            mensagem = wsUniAcesso.RetornaChaveAcesso(usuario, senha, ConfigurationManager.AppSettings("PERMISSAO"), "WsPepOffLine", acesso, metodo)
+            chave_acesso = wsUniAcesso.RetornaChaveAcesso(usuario, sistema, ConfigurationManager.AppSettings("PERMISSAO"), "WsPepOffLine", acesso, metodo)
 
             xmlAuth.Operador = usuario
             xmlAuth.Sistema = ConfigurationManager.AppSettings("SISTEMA")
             xmlAuth.Servico = "WsPepOffLine"
-            xmlAuth.Password = mensagem
+            xmlAuth.Password = chave_acesso
 
             ws.AuthHeaderValue = xmlAuth
 
-            ' Decrypted again into xDoc; the loop walks this document and saves its removals back
-            ' to the file.
+            ' Decrypted again into xmlDiagnostico; the loop walks this document and saves its
+            ' removals back to the file.
             func = New Funcao
             xml = New System.Text.StringBuilder
             xml.Append(System.IO.File.ReadAllText(xmlPathDiagnostico))
             xmlDecrypto = New System.Text.StringBuilder
             xmlDecrypto.Append(func.DecryptXML(xml, ConfigurationManager.AppSettings("chave")))
-            xDoc.LoadXml(xmlDecrypto.ToString())
+            xmlDiagnostico.LoadXml(xmlDecrypto.ToString())
             Dim contador As Integer = 0
             Dim msg_sinc As New StringBuilder()
 
-            Dim id_paciente As String = "0"
+            Dim id_prontuario As String = "0"
             Dim parmDiag(2) As String
             Dim lstPessoa As New List(Of String())
-            Dim resultimp As String = String.Empty
-            Dim motivo_atend As String = ""
+            Dim retorno As String = String.Empty
+            Dim nome_pac As String = ""
             Dim id_pessoa_temp As String = String.Empty
-            Dim CodigoBarras As String = String.Empty
+            Dim dt_atend As String = String.Empty
 
-            ' A list taken before the loop: each uploaded entry is removed from xDoc, which would end
-            ' a walk over the live node list.
-            For Each xNodeinsereDiagnostico As XmlNode In xDoc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO").Cast(Of XmlNode).ToList()
+            ' A list taken before the loop: each uploaded entry is removed from xmlDiagnostico,
+            ' which would end a walk over the live node list.
+            For Each xNodeinsereDiagnostico As XmlNode In xmlDiagnostico.SelectNodes("/PEPOFFLINE/DIAGNOSTICO").Cast(Of XmlNode).ToList()
                 If Not IsNothing(xNodeinsereDiagnostico) Then
 
                     ' Values are read by child position, not by name, so reordering or inserting
-                    ' elements in DIAGNOSTICO shifts every field. Index 8 feeds both origem_atend
-                    ' and CodigoBarras.
-                    Dim peso = xNodeinsereDiagnostico.ChildNodes(4).InnerText
-                    Dim altura = xNodeinsereDiagnostico.ChildNodes(6).InnerText
-                    Dim pas = xNodeinsereDiagnostico.ChildNodes(5).InnerText
-                    Dim frequencia = xNodeinsereDiagnostico.ChildNodes(7).InnerText
-                    Dim situacao_paciente = xNodeinsereDiagnostico.ChildNodes(14).InnerText
+                    ' elements in DIAGNOSTICO shifts every field. Index 8 feeds both data_ini_prontu
+                    ' and dt_atend.
+                    Dim cidPrincipal = xNodeinsereDiagnostico.ChildNodes(4).InnerText
+                    Dim cidPrincipalDesc = xNodeinsereDiagnostico.ChildNodes(6).InnerText
+                    Dim cidSecundario = xNodeinsereDiagnostico.ChildNodes(5).InnerText
+                    Dim cidSecundarioDesc = xNodeinsereDiagnostico.ChildNodes(7).InnerText
+                    Dim id_empresa_sist = xNodeinsereDiagnostico.ChildNodes(14).InnerText
                     Dim idagenda = xNodeinsereDiagnostico.ChildNodes(1).InnerText
-                    Dim id_daldaren = xNodeinsereDiagnostico.ChildNodes(12).InnerText
+                    Dim id_instal = xNodeinsereDiagnostico.ChildNodes(12).InnerText
                     Dim id_pessoa = xNodeinsereDiagnostico.ChildNodes(2).InnerText
                     Dim id_prestador = xNodeinsereDiagnostico.ChildNodes(13).InnerText
-                    Dim atestado = xNodeinsereDiagnostico.ChildNodes(15).InnerText
-                    Dim origem_atend = xNodeinsereDiagnostico.ChildNodes(8).InnerText
-                    Dim mensagemPaciente = ""
+                    Dim id_usr_sist = xNodeinsereDiagnostico.ChildNodes(15).InnerText
+                    Dim data_ini_prontu = xNodeinsereDiagnostico.ChildNodes(8).InnerText
+                    Dim id_usr_contr = ""
                     Dim msg_sincronizacao = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString
-                    Dim oper_remessa = xNodeinsereDiagnostico.ChildNodes(9).InnerText
-                    Dim reavaliar = xNodeinsereDiagnostico.ChildNodes(3).InnerText
+                    Dim data_fim_prontu = xNodeinsereDiagnostico.ChildNodes(9).InnerText
+                    Dim descricao = xNodeinsereDiagnostico.ChildNodes(3).InnerText
 
                     id_pessoa_temp = id_pessoa
-                    CodigoBarras = xNodeinsereDiagnostico.ChildNodes(8).InnerText
+                    dt_atend = xNodeinsereDiagnostico.ChildNodes(8).InnerText
 
                     ' The summary file is re-read on every pass because earlier passes rewrite it.
                     func = New Funcao
@@ -247,24 +247,24 @@ Public Class Integracao
                     xml.Append(System.IO.File.ReadAllText(pathResumo))
                     xmlDecrypto = New System.Text.StringBuilder
                     xmlDecrypto.Append(func.DecryptXML(xml, ConfigurationManager.AppSettings("chave")))
-                    xmlDiag.LoadXml(xmlDecrypto.ToString())
+                    xmlResumoPaciente.LoadXml(xmlDecrypto.ToString())
 
                     ' idagenda goes into the predicate unquoted, so XPath compares numerically;
                     ' "0123" matches an ID_AGENDA of 123. An entry without a summary has no name
                     ' here; only its diagnosis is sent, further below.
-                    motivo_atend = xmlDiag.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + idagenda.ToString + "]")?.ChildNodes(6).InnerText
+                    nome_pac = xmlResumoPaciente.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + idagenda.ToString + "]")?.ChildNodes(6).InnerText
 
                     ' A purely numeric reply is the new record id. Any other reply skips the
                     ' entry, leaving it on disk, and adds its reason to the report.
-                    id_paciente = ws.InserirProntuPac(situacao_paciente, idagenda, id_daldaren, id_pessoa, id_prestador, atestado, origem_atend, mensagemPaciente, msg_sincronizacao, oper_remessa, reavaliar)
+                    id_prontuario = ws.InserirProntuPac(id_empresa_sist, idagenda, id_instal, id_pessoa, id_prestador, id_usr_sist, data_ini_prontu, id_usr_contr, msg_sincronizacao, data_fim_prontu, descricao)
 
-                    If (System.Text.RegularExpressions.Regex.IsMatch(id_paciente, "^[0-9]+$")) Then
-                        Dim ws_cid As Object = xNodeinsereDiagnostico.ChildNodes(10).InnerText
-                        resultimp = ws.InserirDiagPac(ws_cid, situacao_paciente, id_paciente, atestado, origem_atend, oper_remessa, "", "")
+                    If (System.Text.RegularExpressions.Regex.IsMatch(id_prontuario, "^[0-9]+$")) Then
+                        Dim id_diag_cid As String = xNodeinsereDiagnostico.ChildNodes(10).InnerText
+                        retorno = ws.InserirDiagPac(id_diag_cid, id_empresa_sist, id_prontuario, id_usr_sist, data_ini_prontu, data_fim_prontu, "", "")
 
                         ' A failed diagnosis insert aborts the run. Entries uploaded on earlier
                         ' passes stay removed from the files.
-                        If resultimp <> "OK" Then
+                        If retorno <> "OK" Then
                             Throw New Exception("Erro ao incluir diagnostico")
                         End If
 
@@ -274,13 +274,13 @@ Public Class Integracao
 
                         ' Removes only the entry with this agenda and person from the document
                         ' root, then persists the shortened file.
-                        Dim xndSubiDiho As XmlNode = xNodeinsereDiagnostico.SelectSingleNode("/PEPOFFLINE[DIAGNOSTICO[ID_AGENDA=" + idagenda + "][ID_PESSOA=" + id_pessoa + "]]")
-                        xndSubiDiho.RemoveChild(xNodeinsereDiagnostico.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" + idagenda + "][ID_PESSOA=" + id_pessoa + "]"))
+                        Dim xndRaizDiagnostico As XmlNode = xNodeinsereDiagnostico.SelectSingleNode("/PEPOFFLINE[DIAGNOSTICO[ID_AGENDA=" + idagenda + "][ID_PESSOA=" + id_pessoa + "]]")
+                        xndRaizDiagnostico.RemoveChild(xNodeinsereDiagnostico.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" + idagenda + "][ID_PESSOA=" + id_pessoa + "]"))
 
                         ' The file must end up encrypted with the same key, because every read
                         ' above decrypts it first; the plain XML never reaches the disk.
                         xml = New StringBuilder
-                        xml.Append(xDoc.OuterXml)
+                        xml.Append(xmlDiagnostico.OuterXml)
 
                         Dim xmlCrypto As StringBuilder = New StringBuilder
                         xmlCrypto.Append(func.EncryptXML(xml, ConfigurationManager.AppSettings("chave")))
@@ -297,27 +297,27 @@ Public Class Integracao
                         xml.Append(System.IO.File.ReadAllText(pathResumo))
                         xmlDecrypto = New System.Text.StringBuilder
                         xmlDecrypto.Append(func.DecryptXML(xml, ConfigurationManager.AppSettings("chave")))
-                        xmlX.LoadXml(xmlDecrypto.ToString())
+                        xmlResumo.LoadXml(xmlDecrypto.ToString())
 
-                        Dim resumoX As XmlNode = xmlX.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + idagenda.ToString + "]")
+                        Dim resumoX As XmlNode = xmlResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + idagenda.ToString + "]")
 
                         If Not IsNothing(resumoX) Then
 
-                            Dim sit_pac = resumoX.ChildNodes(2).InnerText
-                            Dim origem_atend_resumo = resumoX.ChildNodes(3).InnerText
-                            Dim id_pessoa_resumo = resumoX.ChildNodes(4).InnerText
-                            Dim id_daldaren_resumo = resumoX.ChildNodes(1).InnerText
-                            Dim msg_sincronizacao_resumo = ""
+                            Dim id_empresa_sist_resumo = resumoX.ChildNodes(2).InnerText
+                            Dim id_usr_sist_resumo = resumoX.ChildNodes(3).InnerText
+                            Dim dt_hora_resp = resumoX.ChildNodes(4).InnerText
+                            Dim resumo = resumoX.ChildNodes(1).InnerText
+                            Dim vlr_final = ""
                             Dim id_agenda_resumo = resumoX.ChildNodes(0).InnerText
 
                             msg_sincronizacao = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString
-                            resultimp = ws.InserirRespPac(sit_pac, origem_atend_resumo, id_pessoa_resumo, id_daldaren_resumo, msg_sincronizacao_resumo, id_agenda_resumo, id_paciente, msg_sincronizacao)
+                            retorno = ws.InserirRespPac(id_empresa_sist_resumo, id_usr_sist_resumo, dt_hora_resp, resumo, vlr_final, id_agenda_resumo, id_prontuario, msg_sincronizacao)
 
                             ' Only entries whose summary was sent are counted; a diagnosis without
                             ' a matching summary adds nothing to the total.
                             contador = contador + 1
 
-                            If resultimp <> "OK" Then
+                            If retorno <> "OK" Then
                                 Throw New Exception("Erro ao incluir resumo")
                             End If
 
@@ -327,11 +327,11 @@ Public Class Integracao
 
                             ' The summary entry is removed and re-encrypted in the same way as the
                             ' diagnosis entry.
-                            Dim xndSubiResp As XmlNode = xmlX.SelectSingleNode("/PEPOFFLINE[RESUMOCONSULTA[ID_AGENDA=" + id_agenda_resumo.ToString + "]]")
-                            xndSubiResp.RemoveChild(xndSubiResp.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + id_agenda_resumo.ToString + "]"))
+                            Dim xndRaizResumo As XmlNode = xmlResumo.SelectSingleNode("/PEPOFFLINE[RESUMOCONSULTA[ID_AGENDA=" + id_agenda_resumo.ToString + "]]")
+                            xndRaizResumo.RemoveChild(xndRaizResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" + id_agenda_resumo.ToString + "]"))
 
                             xml = New StringBuilder
-                            xml.Append(xmlX.OuterXml)
+                            xml.Append(xmlResumo.OuterXml)
 
                             xmlCrypto = New StringBuilder
                             xmlCrypto.Append(func.EncryptXML(xml, ConfigurationManager.AppSettings("chave")))
@@ -345,13 +345,13 @@ Public Class Integracao
                             If perfil.nivel = "Medico" Then
 
                                 func = New Funcao
-                                func.inserirAnamnese(id_paciente, id_pessoa_temp, id_agenda_resumo, CodigoBarras, id_daldaren_resumo, motivo_atend, peso, altura, pas, frequencia, reavaliar,
+                                func.inserirAnamnese(id_prontuario, id_pessoa_temp, id_agenda_resumo, dt_atend, resumo, nome_pac, cidPrincipal, cidPrincipalDesc, cidSecundario, cidSecundarioDesc, descricao,
                                                      Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"), id_prestador)
                             End If
                         End If
 
                     Else
-                        msg_sinc.Append(vbCrLf & motivo_atend)
+                        msg_sinc.Append(vbCrLf & nome_pac)
 
                     End If
                 End If
