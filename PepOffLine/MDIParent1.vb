@@ -277,9 +277,9 @@ Public Class MDIParent1
                 newXml.Append(fc.DecryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
 
                 xmlXML.LoadXml(newXml.ToString())
-                Dim nodeJust As Xml.XmlNode = xmlXML.SelectSingleNode("/PEPOFFLINE")
+                Dim nodeRaiz As Xml.XmlNode = xmlXML.SelectSingleNode("/PEPOFFLINE")
 
-                If nodeJust.ChildNodes.Count > 0 Then
+                If nodeRaiz.ChildNodes.Count > 0 Then
                     Return True
                 Else
                     Return False
@@ -390,15 +390,15 @@ Public Class MDIParent1
             Control.CheckForIllegalCrossThreadCalls = False
 
             Dim strPath As String = System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
-            Dim strPath2 As String = System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"
+            Dim strPathResumo As String = System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"
 
             Dim DocumentXML As New Xml.XmlDocument()
-            Dim DocumentTwoXML As New Xml.XmlDocument()
-            Dim DocumentThreeXML As New Xml.XmlDocument()
+            Dim DocumentResumoXML As New Xml.XmlDocument()
+            Dim DocumentNomePacXML As New Xml.XmlDocument()
 
             ' Both files must exist before anything is sent. The combined check comes first so the
             ' user sees a single message when neither is there.
-            If Not System.IO.File.Exists(strPath) And Not System.IO.File.Exists(strPath2) Then
+            If Not System.IO.File.Exists(strPath) And Not System.IO.File.Exists(strPathResumo) Then
                 Throw New Exception("Não há informações para serem importadas para o PEP-Online")
             End If
 
@@ -406,11 +406,11 @@ Public Class MDIParent1
                 Throw New Exception("Nenhum diagnóstico cadastrado")
             End If
 
-            If Not System.IO.File.Exists(strPath2) Then
+            If Not System.IO.File.Exists(strPathResumo) Then
                 Throw New Exception("Nenhuma anamnese cadastrada")
             End If
 
-            If System.IO.File.Exists(strPath) Or System.IO.File.Exists(strPath2) Then
+            If System.IO.File.Exists(strPath) Or System.IO.File.Exists(strPathResumo) Then
 
                 If System.IO.File.Exists(strPath) Then
 
@@ -421,12 +421,12 @@ Public Class MDIParent1
                     newXml = New Text.StringBuilder()
                     newXml.Append(fc.DecryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
                     DocumentXML.LoadXml(newXml.ToString())
-                    Dim nodeJust As Xml.XmlNode = DocumentXML.SelectSingleNode("/PEPOFFLINE")
+                    Dim nodeRaiz As Xml.XmlNode = DocumentXML.SelectSingleNode("/PEPOFFLINE")
 
                     ' An empty diagnosis file ends the run here. isSincronizando becomes True only
                     ' when there is something to send, and from then on the exit menu refuses to
                     ' close.
-                    If nodeJust.ChildNodes.Count = 0 Then
+                    If nodeRaiz.ChildNodes.Count = 0 Then
                         Throw New Exception("Não há informações para serem importadas para o PEP-Online")
                     Else
                         Me.isSincronizando = True
@@ -437,18 +437,18 @@ Public Class MDIParent1
                     End If
                 End If
 
-                If System.IO.File.Exists(strPath2) Then
-                    DocumentTwoXML = New Xml.XmlDocument()
+                If System.IO.File.Exists(strPathResumo) Then
+                    DocumentResumoXML = New Xml.XmlDocument()
                     fc = New BLL.Funcao()
                     originalXml = New Text.StringBuilder
-                    originalXml.Append(IO.File.ReadAllText(strPath2))
+                    originalXml.Append(IO.File.ReadAllText(strPathResumo))
                     newXml = New Text.StringBuilder
                     newXml.Append(fc.DecryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
-                    DocumentTwoXML.LoadXml(newXml.ToString())
-                    Dim nodeJustTwo As Xml.XmlNode = DocumentTwoXML.SelectSingleNode("/PEPOFFLINE")
+                    DocumentResumoXML.LoadXml(newXml.ToString())
+                    Dim nodeRaizResumo As Xml.XmlNode = DocumentResumoXML.SelectSingleNode("/PEPOFFLINE")
 
                     ' The summary file must hold at least one entry as well.
-                    If nodeJustTwo.ChildNodes.Count = 0 Then
+                    If nodeRaizResumo.ChildNodes.Count = 0 Then
                         Throw New Exception("Nenhuma anamnese foi cadastrada")
                     End If
                 End If
@@ -459,14 +459,14 @@ Public Class MDIParent1
             Dim header As New WsPepOffline.AuthHeader()
 
             Dim token As String
-            Dim key As String = System.Configuration.ConfigurationManager.AppSettings("SISTEMA")
+            Dim sistema As String = System.Configuration.ConfigurationManager.AppSettings("SISTEMA")
             Dim login As String = perfil.idUsrSist
             Dim senha As String = "<ACCESS_PASSWORD>"
             Dim codigoSist As String = "<SYSTEM_CODE>"
             ' The access token returned here is sent as the header password. The login comes from
             ' the signed-in profile, so perfil must be set before a run.
             token = servicoAcesso.RetornaChaveAcesso(login, _
-                                                    key, _
+                                                    sistema, _
                                                     System.Configuration.ConfigurationManager.AppSettings("PERMISSAO"), _
                                                     "WsPepOffLine", _
                                                     senha, _
@@ -489,10 +489,10 @@ Public Class MDIParent1
 
             Dim count As Integer = 0
             Dim mensagem As New Text.StringBuilder
-            Dim countProntuario As String = "0"
+            Dim idProntuario As String = "0"
             Dim arr As String() = New String(2) {}
             Dim arrAg As New List(Of String())
-            Dim countCid As String = String.Empty
+            Dim retorno As String = String.Empty
 
             Dim pNome As String = ""
 
@@ -506,8 +506,8 @@ Public Class MDIParent1
 
                     Dim cidPrincipal As String = row.Item("CIDPRINCIPAL").InnerText
                     Dim cidPrincipalDesc As String = row.Item("CIDPRINCIPALDESC").InnerText
-                    Dim cidOrigem As String = row.Item("CIDSECUNDARIO").InnerText
-                    Dim cidOrigemDesc As String = row.Item("CIDSECUNDARIODESC").InnerText
+                    Dim cidSecundario As String = row.Item("CIDSECUNDARIO").InnerText
+                    Dim cidSecundarioDesc As String = row.Item("CIDSECUNDARIODESC").InnerText
                     Dim idEmpresaSist As String = row.Item("ID_EMPRESA_SIST").InnerText
                     Dim idAgenda As String = row.Item("ID_AGENDA").InnerText
                     Dim idInstal As String = row.Item("ID_INSTAL").InnerText
@@ -515,7 +515,7 @@ Public Class MDIParent1
                     Dim idPrestador As String = row.Item("ID_PRESTADOR").InnerText
                     Dim idUsrSist As String = row.Item("ID_USR_SIST").InnerText
                     Dim dtIni As String = row.Item("DATA_INI_PRONTU").InnerText
-                    Dim dtFim As String = ""
+                    Dim idUsrContr As String = ""
                     Dim descPront As String = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString()
                     Dim dtAtendPront As String = row.Item("DATA_FIM_PRONTU").InnerText
                     Dim descrProntu As String = row.Item("DESCRICAO").InnerText
@@ -525,33 +525,33 @@ Public Class MDIParent1
 
                     fc = New BLL.Funcao()
                     originalXml = New Text.StringBuilder
-                    originalXml.Append(IO.File.ReadAllText(strPath2))
+                    originalXml.Append(IO.File.ReadAllText(strPathResumo))
                     newXml = New Text.StringBuilder
                     newXml.Append(fc.DecryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
-                    DocumentThreeXML.LoadXml(newXml.ToString())
+                    DocumentNomePacXML.LoadXml(newXml.ToString())
                     ' The patient name comes from the consultation summary with the same ID_AGENDA
                     ' in resumoconsulta.xml; a diagnosis without one has no name. The id is placed
                     ' in the XPath without quotes, so it is compared as a number: 123 also matches a
                     ' stored 0123.
-                    pNome = DocumentThreeXML.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]")?.Item("NOME_PAC").InnerText
+                    pNome = DocumentNomePacXML.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]")?.Item("NOME_PAC").InnerText
 
                     '1 - Chamada do WebService para inserir prontuário
                     ' A record created on an earlier run, kept in ID_PRONTU_PAC, is not created again.
-                    countProntuario = If(IsNothing(row.Item("ID_PRONTU_PAC")), servicoPep.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSist, dtIni, dtFim, descPront, dtAtendPront, descrProntu), row.Item("ID_PRONTU_PAC").InnerText)
+                    idProntuario = If(IsNothing(row.Item("ID_PRONTU_PAC")), servicoPep.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSist, dtIni, idUsrContr, descPront, dtAtendPront, descrProntu), row.Item("ID_PRONTU_PAC").InnerText)
 
                     ' A reply made only of digits is the id of the record just created on the
                     ' service, and it is passed as the record id to the diagnosis and summary
                     ' calls. Any other reply, including an empty one, counts as a patient not
                     ' registered in PEP. The name is collected for the final message, and the
                     ' diagnosis stays in the local file for a later run.
-                    If System.Text.RegularExpressions.Regex.IsMatch(countProntuario, "^[0-9]+$") Then
+                    If System.Text.RegularExpressions.Regex.IsMatch(idProntuario, "^[0-9]+$") Then
 
                         '2 - Chamada do WebService para inserir diagnóstico
-                        Dim idProntu As Object = row.Item("ID_DIAG_CID_PRINC").InnerText
+                        Dim idDiagCid As String = row.Item("ID_DIAG_CID_PRINC").InnerText
                         ' DIAG_ENVIADO marks a diagnosis already accepted on an earlier run.
-                        countCid = If(Not IsNothing(row.Item("DIAG_ENVIADO")), "OK", servicoPep.InserirDiagPac(idProntu, _
+                        retorno = If(Not IsNothing(row.Item("DIAG_ENVIADO")), "OK", servicoPep.InserirDiagPac(idDiagCid, _
                                                              idEmpresaSist, _
-                                                             countProntuario, _
+                                                             idProntuario, _
                                                              idUsrSist, _
                                                              dtIni, _
                                                              dtAtendPront, _
@@ -561,8 +561,8 @@ Public Class MDIParent1
                         ' Any reply other than "OK" aborts the loop before this row is removed.
                         ' Rows handled in earlier passes are already gone from the file. The record
                         ' stays on the service, so its id is kept with the row for the next run.
-                        If countCid <> "OK" Then
-                            If IsNothing(row.Item("ID_PRONTU_PAC")) Then row.AppendChild(DocumentXML.CreateElement("ID_PRONTU_PAC")).InnerText = countProntuario
+                        If retorno <> "OK" Then
+                            If IsNothing(row.Item("ID_PRONTU_PAC")) Then row.AppendChild(DocumentXML.CreateElement("ID_PRONTU_PAC")).InnerText = idProntuario
                             IO.File.WriteAllText(strPath, fc.EncryptXML(New Text.StringBuilder(DocumentXML.OuterXml), System.Configuration.ConfigurationManager.AppSettings("chave")))
                             Throw New Exception("Erro ao incluir diagnostico")
                         End If
@@ -572,11 +572,11 @@ Public Class MDIParent1
                         arrAg.Add(arr)
 
                         'Remove diagnostico 
-                        Dim nodeJustRemove As Xml.XmlNode = row.SelectSingleNode("/PEPOFFLINE[DIAGNOSTICO[ID_AGENDA=" & idAgenda & "][ID_PESSOA=" & idPessoa & "]]")
+                        Dim nodeRaizDiagnostico As Xml.XmlNode = row.SelectSingleNode("/PEPOFFLINE[DIAGNOSTICO[ID_AGENDA=" & idAgenda & "][ID_PESSOA=" & idPessoa & "]]")
                         ' The path is absolute, so it is matched against the whole document. It
                         ' removes the first DIAGNOSTICO whose ID_AGENDA and ID_PESSOA equal this
                         ' row's.
-                        nodeJustRemove.RemoveChild(row.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" & idAgenda & "][ID_PESSOA=" & idPessoa & "]"))
+                        nodeRaizDiagnostico.RemoveChild(row.SelectSingleNode("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" & idAgenda & "][ID_PESSOA=" & idPessoa & "]"))
                         ' EncryptXML takes text, so the trimmed document's text is encrypted and
                         ' written over the file; the plain XML never reaches the disk.
                         originalXml = New Text.StringBuilder
@@ -597,30 +597,30 @@ Public Class MDIParent1
                         ' resumoconsulta.xml is read again on every pass because earlier passes
                         ' may have removed entries from it.
                         originalXml = New Text.StringBuilder
-                        originalXml.Append(IO.File.ReadAllText(strPath2))
+                        originalXml.Append(IO.File.ReadAllText(strPathResumo))
                         newXml = New Text.StringBuilder
                         newXml.Append(fc.DecryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
-                        DocumentTwoXML.LoadXml(newXml.ToString())
+                        DocumentResumoXML.LoadXml(newXml.ToString())
 
-                        Dim nodeResumo As Xml.XmlNode = DocumentTwoXML.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]")
+                        Dim nodeResumo As Xml.XmlNode = DocumentResumoXML.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]")
 
                         If Not IsNothing(nodeResumo) Then
                             idEmpresaSist = nodeResumo.Item("ID_EMPRESA_SIST").InnerText
                             idUsrSist = nodeResumo.Item("ID_USR_SIST").InnerText
                             Dim dtHoraResp As String = nodeResumo.Item("DT_HORA_RESP").InnerText
                             Dim resumo As String = nodeResumo.Item("RESUMO").InnerText
-                            Dim idPessoaProf As String = ""
+                            Dim vlrFinal As String = ""
                             idAgenda = nodeResumo.Item("ID_AGENDA").InnerText
                             descPront = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString()
 
                             '1 - Chamada do WebService para inserir anamnese
-                            countCid = servicoPep.InserirRespPac(idEmpresaSist, _
+                            retorno = servicoPep.InserirRespPac(idEmpresaSist, _
                                                                  idUsrSist, _
                                                                  dtHoraResp, _
                                                                  resumo, _
-                                                                 idPessoaProf, _
+                                                                 vlrFinal, _
                                                                  idAgenda, _
-                                                                 countProntuario, _
+                                                                 idProntuario, _
                                                                  descPront)
 
                             ' Only summaries are counted. A reply other than "OK" throws right
@@ -630,8 +630,8 @@ Public Class MDIParent1
 
                             ' The diagnosis, already removed, goes back to its file marked as sent
                             ' to this record, so a later run sends only the summary.
-                            If countCid <> "OK" Then
-                                If IsNothing(row.Item("ID_PRONTU_PAC")) Then row.AppendChild(DocumentXML.CreateElement("ID_PRONTU_PAC")).InnerText = countProntuario
+                            If retorno <> "OK" Then
+                                If IsNothing(row.Item("ID_PRONTU_PAC")) Then row.AppendChild(DocumentXML.CreateElement("ID_PRONTU_PAC")).InnerText = idProntuario
                                 If IsNothing(row.Item("DIAG_ENVIADO")) Then row.AppendChild(DocumentXML.CreateElement("DIAG_ENVIADO")).InnerText = "S"
                                 DocumentXML.DocumentElement.AppendChild(row)
                                 IO.File.WriteAllText(strPath, fc.EncryptXML(New Text.StringBuilder(DocumentXML.OuterXml), System.Configuration.ConfigurationManager.AppSettings("chave")))
@@ -643,12 +643,12 @@ Public Class MDIParent1
                             arrAg.Add(arr)
 
                             'Remove resumo
-                            Dim nodeJustTwoRemove As Xml.XmlNode = DocumentTwoXML.SelectSingleNode("/PEPOFFLINE[RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]]")
+                            Dim nodeRaizResumoRemove As Xml.XmlNode = DocumentResumoXML.SelectSingleNode("/PEPOFFLINE[RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]]")
                             ' Removes only the first RESUMOCONSULTA with this ID_AGENDA.
-                            nodeJustTwoRemove.RemoveChild(nodeJustTwoRemove.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]"))
+                            nodeRaizResumoRemove.RemoveChild(nodeRaizResumoRemove.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString() & "]"))
 
                             originalXml = New Text.StringBuilder
-                            originalXml.Append(DocumentTwoXML.OuterXml)
+                            originalXml.Append(DocumentResumoXML.OuterXml)
                             cripXml = New Text.StringBuilder
                             cripXml.Append(fc.EncryptXML(originalXml, System.Configuration.ConfigurationManager.AppSettings("chave")))
 
@@ -662,7 +662,7 @@ Public Class MDIParent1
                                 ' Only the Medico profile gets the local history entry, written
                                 ' with the record id the service returned.
                                 fc = New BLL.Funcao()
-                                fc.inserirAnamnese(countProntuario, _
+                                fc.inserirAnamnese(idProntuario, _
                                                    idPessoaPac, _
                                                    idAgenda, _
                                                    dtAtend, _
@@ -670,8 +670,8 @@ Public Class MDIParent1
                                                    pNome, _
                                                    cidPrincipal, _
                                                    cidPrincipalDesc, _
-                                                   cidOrigem, _
-                                                   cidOrigemDesc, _
+                                                   cidSecundario, _
+                                                   cidSecundarioDesc, _
                                                    descrProntu, _
                                                    System.Environment.GetEnvironmentVariable("LocalAppData") & System.Configuration.ConfigurationManager.AppSettings("pathXML"), _
                                                    System.Configuration.ConfigurationManager.AppSettings("chave"), _

@@ -185,10 +185,10 @@ Public Class frmInicio
                                   End If
                                   pnlSincronizando.Visible = True
                               End Sub)
-                    Dim app As New WsPepOffline.Service
+                    Dim servicoPep As New WsPepOffline.Service
                     ' An exception here, including one from the service test, is handled by the
                     ' Catch below. That Catch decides whether to keep polling.
-                    Dim online As Boolean = app.TestarWebService()
+                    Dim online As Boolean = servicoPep.TestarWebService()
                     Threading.Thread.Sleep(1)
                     Me.Invoke(Sub()
                                   Label5.Location = New Point(4, 22)
@@ -280,7 +280,7 @@ Public Class frmInicio
 
             Dim bll_funcao As New BLL.Funcao, txtCrypt As New System.Text.StringBuilder
 
-            Dim xml As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
+            Dim xmlDiagnostico As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
             Dim xmlResumo As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\resumoconsulta.xml"
 
             Dim doc As New Xml.XmlDocument
@@ -289,10 +289,10 @@ Public Class frmInicio
 
             ' Both files must exist. If either is missing, the run aborts with a message naming
             ' the missing one.
-            If Not IO.File.Exists(xml) And Not IO.File.Exists(xmlResumo) Then
+            If Not IO.File.Exists(xmlDiagnostico) And Not IO.File.Exists(xmlResumo) Then
                 Throw New Exception("Não há informações para serem importadas para o PEP-Online")
             Else
-                If Not IO.File.Exists(xml) Then
+                If Not IO.File.Exists(xmlDiagnostico) Then
                     Throw New Exception("Nenhum diagnóstico cadastrado")
                 End If
                 If Not IO.File.Exists(xmlResumo) Then
@@ -300,12 +300,12 @@ Public Class frmInicio
                 End If
             End If
 
-            If IO.File.Exists(xml) Or IO.File.Exists(xmlResumo) Then
-                If IO.File.Exists(xml) Then
+            If IO.File.Exists(xmlDiagnostico) Or IO.File.Exists(xmlResumo) Then
+                If IO.File.Exists(xmlDiagnostico) Then
                     doc = New Xml.XmlDocument()
                     bll_funcao = New BLL.Funcao
                     txtCrypt = New System.Text.StringBuilder
-                    txtCrypt.Append(IO.File.ReadAllText(xml))
+                    txtCrypt.Append(IO.File.ReadAllText(xmlDiagnostico))
                     Dim txtXML As New System.Text.StringBuilder
                     txtXML.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
                     doc.LoadXml(txtXML.ToString())
@@ -336,27 +336,27 @@ Public Class frmInicio
 
             End If
 
-            Dim app As New WsPepOffline.Service
-            Dim u As New WsUniAcesso.Service
+            Dim servicoPep As New WsPepOffline.Service
+            Dim servicoAcesso As New WsUniAcesso.Service
             Dim auth As New WsPepOffline.AuthHeader
             Dim sistema As String = ConfigurationManager.AppSettings("SISTEMA")
             Dim idUsrSist As String = perfil.idUsrSist
             Dim metodoAcesso As String = "<ACCESS_METHOD_KEY>"
             Dim passw As String = "<ACCESS_PASSWORD>"
             ' The access key must be obtained and set in the AuthHeader before the first call on
-            ' app.
-            Dim password As String = u.RetornaChaveAcesso(idUsrSist, sistema, ConfigurationManager.AppSettings("PERMISSAO"), "WsPepOffLine", metodoAcesso, passw)
+            ' servicoPep.
+            Dim chaveAcesso As String = servicoAcesso.RetornaChaveAcesso(idUsrSist, sistema, ConfigurationManager.AppSettings("PERMISSAO"), "WsPepOffLine", metodoAcesso, passw)
             auth.Operador = idUsrSist
             auth.Sistema = ConfigurationManager.AppSettings("SISTEMA")
             auth.Servico = "WsPepOffLine"
-            auth.Password = password
+            auth.Password = chaveAcesso
 
-            app.AuthHeaderValue = auth
+            servicoPep.AuthHeaderValue = auth
             bll_funcao = New BLL.Funcao
             txtCrypt = New System.Text.StringBuilder
             ' The diagnosis file is decrypted again here, and the loop below iterates this freshly
             ' loaded doc.
-            txtCrypt.Append(IO.File.ReadAllText(xml))
+            txtCrypt.Append(IO.File.ReadAllText(xmlDiagnostico))
 
             Dim txtXML2 As New System.Text.StringBuilder
             txtXML2.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
@@ -364,11 +364,11 @@ Public Class frmInicio
             doc.LoadXml(txtXML2.ToString())
             Dim cont As Integer = 0
             Dim textoFalha As New System.Text.StringBuilder
-            Dim idProntu As String = "0"
+            Dim idProntuario As String = "0"
             Dim vetor(2) As String
             Dim listaTxt As New Generic.List(Of String())
-            Dim chave As Object
-            Dim erro As String = String.Empty
+            Dim idDiagCid As String
+            Dim retorno As String = String.Empty
             Dim codPessoa As String = String.Empty
 
             ' A list taken before the loop: each sent entry is removed from doc, which would end a
@@ -390,7 +390,7 @@ Public Class frmInicio
                     Dim idPrestador As String = node("ID_PRESTADOR").InnerText
                     Dim idUsrSistDiag As String = node("ID_USR_SIST").InnerText
                     Dim data_ini_prontu As String = node("DATA_INI_PRONTU").InnerText
-                    Dim dash As String = ""
+                    Dim idUsrContr As String = ""
                     Dim descricao As String = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString
                     Dim data_fim_prontu As String = node("DATA_FIM_PRONTU").InnerText
                     Dim procedimentosDescricao As String = node("DESCRICAO").InnerText
@@ -411,24 +411,24 @@ Public Class frmInicio
                     ' it. A diagnosis without a summary with this ID_AGENDA has no name to list.
                     Dim nomePac As String = docResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]")?.Item("NOME_PAC").InnerText
                     ' A record created on an earlier run, kept in ID_PRONTU_PAC, is not created again.
-                    idProntu = If(IsNothing(node("ID_PRONTU_PAC")), app.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSistDiag, data_ini_prontu, dash, descricao, data_fim_prontu, procedimentosDescricao), node("ID_PRONTU_PAC").InnerText)
+                    idProntuario = If(IsNothing(node("ID_PRONTU_PAC")), servicoPep.InserirProntuPac(idEmpresaSist, idAgenda, idInstal, idPessoa, idPrestador, idUsrSistDiag, data_ini_prontu, idUsrContr, descricao, data_fim_prontu, procedimentosDescricao), node("ID_PRONTU_PAC").InnerText)
 
                     ' The service returns the new record id as digits. Any other reply counts as a
                     ' patient not registered online: the name goes to textoFalha and the diagnosis
                     ' stays in the file for a later run.
-                    If System.Text.RegularExpressions.Regex.IsMatch(idProntu, "^[0-9]+$") Then
+                    If System.Text.RegularExpressions.Regex.IsMatch(idProntuario, "^[0-9]+$") Then
 
                         ' ID_DIAG_CID_PRINC is passed through unchanged as the key of the
                         ' diagnosis record.
-                        chave = node("ID_DIAG_CID_PRINC").InnerText
+                        idDiagCid = node("ID_DIAG_CID_PRINC").InnerText
                         ' DIAG_ENVIADO marks a diagnosis already accepted on an earlier run.
-                        erro = If(IsNothing(node("DIAG_ENVIADO")), app.InserirDiagPac(chave, idEmpresaSist, idProntu, idUsrSistDiag, data_ini_prontu, data_fim_prontu, "", ""), "OK")
+                        retorno = If(IsNothing(node("DIAG_ENVIADO")), servicoPep.InserirDiagPac(idDiagCid, idEmpresaSist, idProntuario, idUsrSistDiag, data_ini_prontu, data_fim_prontu, "", ""), "OK")
                         ' A reply other than "OK" aborts the run before the local entry is
                         ' removed. The record stays on the service, so its id is kept with the
                         ' entry for the next run.
-                        If Not erro = "OK" Then
-                            If IsNothing(node("ID_PRONTU_PAC")) Then node.AppendChild(doc.CreateElement("ID_PRONTU_PAC")).InnerText = idProntu
-                            IO.File.WriteAllText(xml, bll_funcao.EncryptXML(New System.Text.StringBuilder(doc.OuterXml), ConfigurationManager.AppSettings("chave")))
+                        If Not retorno = "OK" Then
+                            If IsNothing(node("ID_PRONTU_PAC")) Then node.AppendChild(doc.CreateElement("ID_PRONTU_PAC")).InnerText = idProntuario
+                            IO.File.WriteAllText(xmlDiagnostico, bll_funcao.EncryptXML(New System.Text.StringBuilder(doc.OuterXml), ConfigurationManager.AppSettings("chave")))
                             Throw New Exception("Erro ao incluir diagnostico.")
                         End If
 
@@ -446,12 +446,12 @@ Public Class frmInicio
                         txtCrypt = New System.Text.StringBuilder
                         txtCrypt.Append(doc.OuterXml)
 
-                        Dim txtXML2x As New System.Text.StringBuilder
-                        txtXML2x.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+                        Dim txtCriptografado As New System.Text.StringBuilder
+                        txtCriptografado.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
 
                         Dim gravador As IO.StreamWriter
                         gravador = IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
-                        gravador.Write(txtXML2x.ToString())
+                        gravador.Write(txtCriptografado.ToString())
                         gravador.Flush()
                         gravador.Close()
 
@@ -468,21 +468,21 @@ Public Class frmInicio
                         docResumo.LoadXml(txtXML2.ToString())
                         ' If no summary has this ID_AGENDA, only the diagnosis is sent and cont
                         ' does not change.
-                        Dim resumo_n As Xml.XmlNode = docResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]")
-                        If Not IsNothing(resumo_n) Then
+                        Dim noResumo As Xml.XmlNode = docResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]")
+                        If Not IsNothing(noResumo) Then
                             ' For the summary insert, ID_EMPRESA_SIST, ID_USR_SIST and ID_AGENDA
                             ' come from the summary node and replace the values read from the
                             ' diagnosis.
-                            idEmpresaSist = resumo_n("ID_EMPRESA_SIST").InnerText
-                            idUsrSistDiag = resumo_n("ID_USR_SIST").InnerText
-                            Dim DT_HORA_RESP As String = resumo_n("DT_HORA_RESP").InnerText
-                            Dim txtResumo As String = resumo_n("RESUMO").InnerText
-                            Dim notas As String = ""
-                            idAgenda = resumo_n("ID_AGENDA").InnerText
+                            idEmpresaSist = noResumo("ID_EMPRESA_SIST").InnerText
+                            idUsrSistDiag = noResumo("ID_USR_SIST").InnerText
+                            Dim dtHoraResp As String = noResumo("DT_HORA_RESP").InnerText
+                            Dim txtResumo As String = noResumo("RESUMO").InnerText
+                            Dim vlrFinal As String = ""
+                            idAgenda = noResumo("ID_AGENDA").InnerText
 
                             Dim descricao2 As String = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString
 
-                            erro = app.InserirRespPac(idEmpresaSist, idUsrSistDiag, DT_HORA_RESP, txtResumo, notas, idAgenda, idProntu, descricao2)
+                            retorno = servicoPep.InserirRespPac(idEmpresaSist, idUsrSistDiag, dtHoraResp, txtResumo, vlrFinal, idAgenda, idProntuario, descricao2)
 
                             ' cont counts summary inserts and picks the wording of the final
                             ' message: 0, 1 or more than 1.
@@ -490,11 +490,11 @@ Public Class frmInicio
 
                             ' The diagnosis, already removed, goes back to its file marked as sent
                             ' to this record, so a later run sends only the summary.
-                            If Not erro = "OK" Then
-                                If IsNothing(node("ID_PRONTU_PAC")) Then node.AppendChild(doc.CreateElement("ID_PRONTU_PAC")).InnerText = idProntu
+                            If Not retorno = "OK" Then
+                                If IsNothing(node("ID_PRONTU_PAC")) Then node.AppendChild(doc.CreateElement("ID_PRONTU_PAC")).InnerText = idProntuario
                                 If IsNothing(node("DIAG_ENVIADO")) Then node.AppendChild(doc.CreateElement("DIAG_ENVIADO")).InnerText = "S"
                                 doc.DocumentElement.AppendChild(node)
-                                IO.File.WriteAllText(xml, bll_funcao.EncryptXML(New System.Text.StringBuilder(doc.OuterXml), ConfigurationManager.AppSettings("chave")))
+                                IO.File.WriteAllText(xmlDiagnostico, bll_funcao.EncryptXML(New System.Text.StringBuilder(doc.OuterXml), ConfigurationManager.AppSettings("chave")))
                                 Throw New Exception("Erro ao incluir resumo")
                             End If
 
@@ -510,19 +510,19 @@ Public Class frmInicio
                             txtCrypt = New System.Text.StringBuilder
                             txtCrypt.Append(docResumo.OuterXml)
 
-                            Dim txtXML2xSumario As New System.Text.StringBuilder
-                            txtXML2xSumario.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+                            Dim txtCriptografadoResumo As New System.Text.StringBuilder
+                            txtCriptografadoResumo.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
 
                             Dim gravador2 As IO.StreamWriter
                             gravador2 = IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/resumoconsulta.xml")
-                            gravador2.Write(txtXML2xSumario.ToString())
+                            gravador2.Write(txtCriptografadoResumo.ToString())
                             gravador2.Flush()
                             gravador2.Close()
 
                             ' Only the "Medico" profile also writes the anamnesis locally.
                             If perfil.nivel = "Medico" Then
                                 bll_funcao = New BLL.Funcao
-                                bll_funcao.inserirAnamnese(idProntu, codPessoa, idAgenda, dataIniProntu, txtResumo, nomePac, vlrCidPr, vlrCidPrDesc, vlrCidSec, vlrCidSecDesc, procedimentosDescricao, Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"), idPrestador)
+                                bll_funcao.inserirAnamnese(idProntuario, codPessoa, idAgenda, dataIniProntu, txtResumo, nomePac, vlrCidPr, vlrCidPrDesc, vlrCidSec, vlrCidSecDesc, procedimentosDescricao, Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML"), ConfigurationManager.AppSettings("chave"), idPrestador)
                             End If
                         End If
 
@@ -587,13 +587,13 @@ Public Class frmInicio
 
         Try
 
-            Dim xml As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
+            Dim xmlDiagnostico As String = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
 
-            If IO.File.Exists(xml) Then
+            If IO.File.Exists(xmlDiagnostico) Then
                 Dim doc As New Xml.XmlDocument()
                 Dim bll_funcao As New BLL.Funcao
                 Dim txtCrypt As New System.Text.StringBuilder
-                txtCrypt.Append(IO.File.ReadAllText(xml))
+                txtCrypt.Append(IO.File.ReadAllText(xmlDiagnostico))
                 Dim txtXML As New System.Text.StringBuilder
                 txtXML.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
                 doc.LoadXml(txtXML.ToString())
