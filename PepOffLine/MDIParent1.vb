@@ -41,14 +41,13 @@ Public Class MDIParent1
     End Property
 
     ''' <summary>
-    ''' Declared without a type, so the property is Object. The Boolean behind it is True while
-    ''' integrar is sending records, and the exit menu checks it.
+    ''' True while integrar is sending records, and the exit menu checks it.
     ''' </summary>
-    Public Property isSincronizando()
+    Public Property isSincronizando() As Boolean
         Get
             Return _isSincronizando
         End Get
-        Set(ByVal value)
+        Set(ByVal value As Boolean)
             _isSincronizando = value
         End Set
     End Property
@@ -197,56 +196,51 @@ Public Class MDIParent1
             ' Exit is offered only with more than one MDI child open; otherwise the click does
             ' nothing.
             If MdiChildren.Length > 1 Then
-                Dim blnProssegue As String = String.Empty
-                blnProssegue = MessageBox.Show("Deseja sair do Sistema?", "Aviso", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+                Dim resposta As DialogResult = MessageBox.Show("Deseja sair do Sistema?", "Aviso", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-                If blnProssegue <> String.Empty Then
-                    ' MessageBox.Show returns a DialogResult. Stored in a String it becomes its
-                    ' number, and "7" is DialogResult.No.
-                    If blnProssegue <> "7" Then
-                        ' While an upload is running, here or in frmInicio, exit is refused.
-                        If frmInicio.isSincronizando = True Or isSincronizando = True Then
-                            MessageBox.Show("Aguarde o término da sincronização.", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                If resposta <> DialogResult.No Then
+                    ' While an upload is running, here or in frmInicio, exit is refused.
+                    If frmInicio.isSincronizando = True Or isSincronizando = True Then
+                        MessageBox.Show("Aguarde o término da sincronização.", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Else
+                        ' The Integracao profile closes without uploading.
+                        If perfil.nivel.Equals("Integracao") Then
+                            clickedClose = 1
+                            frmInicio.clickedClose = 1
+                            fechaForm()
                         Else
-                            ' The Integracao profile closes without uploading.
-                            If perfil.nivel.Equals("Integracao") Then
+                            ' Other profiles upload first when diagnostico.xml has entries and
+                            ' the last probe succeeded. Because clickedClose is "1", integrar
+                            ' closes the window when it ends. Otherwise the window closes at
+                            ' once.
+                            If verificarArquivos() And lbStatusServ.Text = "1" Then
+
+                                clickedClose = 1
+                                frmInicio.clickedClose = 1
+                                Control.CheckForIllegalCrossThreadCalls = False
+                                _mThread = New Threading.Thread(AddressOf integrar)
+
+                                ' _blnProcesso keeps a second run from starting while one is
+                                ' active. A new Thread object is built each time, but it is
+                                ' only started when no run is in progress. The flags are set
+                                ' before the start, so a run that ends at once clears them.
+                                If Not _blnProcesso Then
+                                    _blnProcesso = True
+                                    Me.isSincronizando = False
+                                    _mThread.Start()
+                                End If
+
+                                MenuStrip.Items.Item("fmAgenda").Enabled = False
+                                MenuStrip.Items.Item("fmIntegracao").Enabled = False
+                                pnlSincronizando.Visible = True
+                                Me.Label5.Location = New Point(140, 22)
+                                Me.Label5.Text = "Aguarde ..."
+
+                                Exit Sub
+                            Else
                                 clickedClose = 1
                                 frmInicio.clickedClose = 1
                                 fechaForm()
-                            Else
-                                ' Other profiles upload first when diagnostico.xml has entries and
-                                ' the last probe succeeded. Because clickedClose is "1", integrar
-                                ' closes the window when it ends. Otherwise the window closes at
-                                ' once.
-                                If verificarArquivos() And lbStatusServ.Text = "1" Then
-
-                                    clickedClose = 1
-                                    frmInicio.clickedClose = 1
-                                    Control.CheckForIllegalCrossThreadCalls = False
-                                    _mThread = New Threading.Thread(AddressOf integrar)
-
-                                    ' _blnProcesso keeps a second run from starting while one is
-                                    ' active. A new Thread object is built each time, but it is
-                                    ' only started when no run is in progress. The flags are set
-                                    ' before the start, so a run that ends at once clears them.
-                                    If Not _blnProcesso Then
-                                        _blnProcesso = True
-                                        Me.isSincronizando = False
-                                        _mThread.Start()
-                                    End If
-
-                                    MenuStrip.Items.Item("fmAgenda").Enabled = False
-                                    MenuStrip.Items.Item("fmIntegracao").Enabled = False
-                                    pnlSincronizando.Visible = True
-                                    Me.Label5.Location = New Point(140, 22)
-                                    Me.Label5.Text = "Aguarde ..."
-
-                                    Exit Sub
-                                Else
-                                    clickedClose = 1
-                                    frmInicio.clickedClose = 1
-                                    fechaForm()
-                                End If
                             End If
                         End If
                     End If
@@ -334,30 +328,27 @@ Public Class MDIParent1
             If Me.lbStatusServ.Text = "1" Then
                 Control.CheckForIllegalCrossThreadCalls = False
 
-                Dim strPath As String = String.Empty
-                strPath = MessageBox.Show("Deseja integrar com o PEP-Online?", "Aviso", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+                Dim resposta As DialogResult = MessageBox.Show("Deseja integrar com o PEP-Online?", "Aviso", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
-                If strPath <> String.Empty Then
-                    If strPath = "7" Then
-                        Return
-                    Else
-                        _mThread = New Threading.Thread(AddressOf integrar)
+                If resposta = DialogResult.No Then
+                    Return
+                Else
+                    _mThread = New Threading.Thread(AddressOf integrar)
 
-                        ' The flags are set before the start, so a run that ends at once clears
-                        ' them.
-                        If Not _blnProcesso Then
-                            _blnProcesso = True
-                            Me.isSincronizando = False
-                            _mThread.Start()
-                        End If
-
-                        MenuStrip.Items.Item("fmAgenda").Enabled = False
-                        MenuStrip.Items.Item("fmIntegracao").Enabled = False
-                        pnlSincronizando.Visible = True
-                        Me.Label5.Location = New Point(140, 22)
-                        Me.Label5.Text = "Aguarde ..."
-                        Exit Sub
+                    ' The flags are set before the start, so a run that ends at once clears
+                    ' them.
+                    If Not _blnProcesso Then
+                        _blnProcesso = True
+                        Me.isSincronizando = False
+                        _mThread.Start()
                     End If
+
+                    MenuStrip.Items.Item("fmAgenda").Enabled = False
+                    MenuStrip.Items.Item("fmIntegracao").Enabled = False
+                    pnlSincronizando.Visible = True
+                    Me.Label5.Location = New Point(140, 22)
+                    Me.Label5.Text = "Aguarde ..."
+                    Exit Sub
                 End If
             ElseIf Me.lbStatusServ.Text = "0" Then
                 MessageBox.Show("Sem conexão no momento, aguarde o retorno de sua conexão", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -97,7 +97,7 @@ Public Class frmAlterarSenha
     End Sub
     Private Sub txtAltLogin_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAltLogin.KeyPress
         Try
-            If e.KeyChar = ChrW(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 txtAltSenhaAtual.Focus()
             End If
         Catch ex As Exception
@@ -107,7 +107,7 @@ Public Class frmAlterarSenha
 
     Private Sub txtAltSenhaAtual_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAltSenhaAtual.KeyPress
         Try
-            If e.KeyChar = ChrW(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 txtAltSenhaNova.Focus()
             End If
         Catch ex As Exception
@@ -117,7 +117,7 @@ Public Class frmAlterarSenha
 
     Private Sub txtAltSenhaNova_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAltSenhaNova.KeyPress
         Try
-            If e.KeyChar = ChrW(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 btnAltOk_Click(Nothing, Nothing)
             End If
         Catch ex As Exception

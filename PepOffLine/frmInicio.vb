@@ -8,11 +8,11 @@ Public Class frmInicio
     Private _isSincronizando As Boolean
     Private _clickedClose As String
 
-    Public Property isSincronizando
+    Public Property isSincronizando As Boolean
         Get
             Return _isSincronizando
         End Get
-        Set(ByVal value)
+        Set(ByVal value As Boolean)
             _isSincronizando = value
         End Set
     End Property

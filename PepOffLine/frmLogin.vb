@@ -75,7 +75,7 @@ Public Class frmLogin
 
     Private Sub txtLogin_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtLogin.KeyPress
         Try
-            If e.KeyChar = ChrW(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 txtSenha.Focus()
             End If
         Catch ex As Exception
@@ -85,7 +85,7 @@ Public Class frmLogin
 
     Private Sub txtSenha_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtSenha.KeyPress
         Try
-            If e.KeyChar = ChrW(13) Then
+            If e.KeyChar = ControlChars.Cr Then
                 btnOk_Click(Nothing, Nothing)
             End If
         Catch ex As Exception
