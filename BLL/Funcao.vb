@@ -224,8 +224,7 @@ Public Class Funcao
 
     Public Shared Sub downloadPepOffline(ByVal pathInstalador As String, ByVal webBrowser As WebBrowser)
 
-        Dim u As Uri = New Uri(pathInstalador)
-        webBrowser.Url = u
+        webBrowser.Url = New Uri(pathInstalador)
     End Sub
 
     Public Function EncryptXML(ByVal XMLSTR As StringBuilder, ByVal chave As String) As String
@@ -265,7 +264,7 @@ Public Class Funcao
     Public Function DecryptXML(ByVal XMLSTR As StringBuilder, ByVal chave As String) As String
         'Declare variaveis
         Dim Desproviderc As Security.Cryptography.DESCryptoServiceProvider
-        Dim ByteArray(XMLSTR.ToString.Length - 1) As Byte
+        Dim ByteArray() As Byte
         Dim CryptoS As Security.Cryptography.CryptoStream
         Dim rgbIV As Byte() = New Byte(7) {18, 52, 86, 120, 144, 171, 205, 239}
         Dim KeyV As Byte() = Text.Encoding.UTF8.GetBytes(chave)
@@ -287,8 +286,7 @@ Public Class Funcao
             'Trecho necessario para finalizar o processo de Descriptografia.
             CryptoS.FlushFinalBlock()
             'Passa a informação Descriptografada
-            Dim _encoding As Text.Encoding = Text.Encoding.UTF8
-            ResultString = _encoding.GetString(ms.ToArray)
+            ResultString = Text.Encoding.UTF8.GetString(ms.ToArray)
         Catch ex As Exception
             ' A wrong key or a damaged file reaches the caller as the error it is.
             Throw

@@ -86,14 +86,11 @@ Public Class MDIParent1
     Private Sub SalvarEmDiscoExternoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalvarEmDiscoExternoToolStripMenuItem.Click
         Try
 
-            Dim strFileName As String
-
             Dim dial As New SaveFileDialog()
             dial.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
             dial.Title = "Salvar Como"
             dial.FileName = "agenda"
             dial.Filter = "Arquivo Xml (*.xml)|*.xml"
-            strFileName = dial.FileName
 
             If dial.ShowDialog() = Windows.Forms.DialogResult.OK Then
                 Dim infoReader As System.IO.FileInfo
@@ -172,7 +169,6 @@ Public Class MDIParent1
 
                 MenuStrip.Visible = False
 
-                Dim frm As New frmLogin
                 FormOpen(True, frmLogin, Me, FormWindowState.Maximized)
             End If
 
@@ -917,11 +913,10 @@ Public Class MDIParent1
                     ' While no exit is requested, both close flags are kept at "0".
                     clickedClose = 0
                     frmInicio.clickedClose = 0
-                    Dim resp As Boolean
                     Dim ws As New WsPepOffline.Service
                     ' A probe that returns, whatever its value, marks the server as connected. Any
                     ' exception marks it disconnected in the Catch below.
-                    resp = ws.TestarWebService()
+                    ws.TestarWebService()
 
                     ' The pause is 1 ms, so each round lasts about as long as the service call
                     ' itself.
@@ -969,10 +964,9 @@ Public Class MDIParent1
             Exit Sub
         Else
             Try
-                Dim resp As Boolean
                 Dim ws As New WsPepOffline.Service
-                ' Only whether the call throws decides the message; resp is not read.
-                resp = ws.TestarWebService()
+                ' Only whether the call throws decides the message; its value is not read.
+                ws.TestarWebService()
                 MessageBox.Show("WebService está trabalhando normalmente no momento", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
                 MessageBox.Show("WebService não está trabalhando no momento", "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Information)

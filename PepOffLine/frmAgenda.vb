@@ -683,5 +683,4 @@ Public Class frmAgenda
         End Try
     End Sub
 
-    Private _primeiraVez As Boolean
 End Class

@@ -22,15 +22,15 @@ Public Class frmAlterarSenha
     Private Sub btnAltOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAltOk.Click
         Try
 
-            If txtAltLogin.Text.ToString.Trim.Equals("") Then
+            If txtAltLogin.Text.Trim.Equals("") Then
                 txtAltLogin.Focus()
                 Throw New Exception("Campo login obrigatório.")
             End If
-            If txtAltSenhaAtual.Text.ToString.Trim.Equals("") Then
+            If txtAltSenhaAtual.Text.Trim.Equals("") Then
                 txtAltSenhaAtual.Focus()
                 Throw New Exception("Campo senha atual obrigatório.")
             End If
-            If txtAltSenhaNova.Text.ToString.Trim.Equals("") Then
+            If txtAltSenhaNova.Text.Trim.Equals("") Then
                 txtAltSenhaNova.Focus()
                 Throw New Exception("Campo nova senha obrigatório.")
             End If

@@ -17,7 +17,7 @@ Public Class frmDiagnostico
     ''' New Boolean starts as False. It becomes True once ListarDiagnostico has added the trash
     ''' column, so later calls remove that column before adding a new one.
     ''' </summary>
-    Dim primeiraVez As New Boolean
+    Dim primeiraVez As Boolean
 #End Region
 
 #Region "Proriedades"
@@ -369,14 +369,14 @@ Public Class frmDiagnostico
             xDoc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
 
             If txtCidPrinc.Text <> "" Then
-                Dim node = xDoc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToString.ToUpper & "']")
+                Dim node = xDoc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")
                 If IsNothing(node) Then
                     Return 1
                 End If
             End If
 
             If txtCidSec.Text <> "" Then
-                Dim node = xDoc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToString.ToUpper & "']")
+                Dim node = xDoc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")
                 If IsNothing(node) Then
                     Return 2
                 End If
@@ -395,7 +395,7 @@ Public Class frmDiagnostico
             Dim valid As Integer = validarCID()
             ' The principal code is required and both codes must exist in the catalogue. The
             ' thrown message reaches the catch below, which shows it and re-enables the form.
-            If valid <> 0 Or txtCidPrinc.Text.ToString.Trim = "" Then
+            If valid <> 0 Or txtCidPrinc.Text.Trim = "" Then
                 If valid = 1 Then
                     Throw New Exception("CID Princpial inválido")
                 ElseIf valid = 2 Then
@@ -413,18 +413,18 @@ Public Class frmDiagnostico
                 ' The descriptions are re-read from the catalogue at save time, because a typed
                 ' code leaves its description box empty. validarCID has already confirmed that
                 ' both non-empty codes exist, so these lookups find a row.
-                TextBox1.Text = xDoc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToString.ToUpper & "']")("DESCR").InnerText
+                TextBox1.Text = xDoc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("DESCR").InnerText
             End If
 
             If txtCidSec.Text <> "" Then
-                TextBox2.Text = xDoc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToString.ToUpper & "']")("DESCR").InnerText
+                TextBox2.Text = xDoc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("DESCR").InnerText
             Else
                 TextBox2.Text = ""
             End If
 
             ' An empty diagnosis text defaults to the principal code's description. Otherwise the
             ' text is uppercased.
-            txtDiagnostico.Text = IIf(txtDiagnostico.Text.ToString.Trim <> "", txtDiagnostico.Text.ToUpper, TextBox1.Text)
+            txtDiagnostico.Text = IIf(txtDiagnostico.Text.Trim <> "", txtDiagnostico.Text.ToUpper, TextBox1.Text)
 
             Dim strXmlFilePath = Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml"
             ' There are three write paths. If the file exists, alt is 1 and the root has children,
@@ -460,7 +460,7 @@ Public Class frmDiagnostico
                     If txtCidPrinc.Text <> "" Then
                         ' Stores the catalogue's ID_DIAG_CID next to the code. An empty code
                         ' stores an empty id.
-                        node.SelectSingleNode("./ID_DIAG_CID_PRINC").InnerText = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToString.ToUpper & "']")("ID_DIAG_CID").InnerText
+                        node.SelectSingleNode("./ID_DIAG_CID_PRINC").InnerText = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
                     Else
                         node.SelectSingleNode("./ID_DIAG_CID_PRINC").InnerText = ""
                     End If
@@ -468,7 +468,7 @@ Public Class frmDiagnostico
                     Dim xDocc2 As New XmlDocument With {.XmlResolver = Nothing}
                     xDocc2.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                     If txtCidSec.Text <> "" Then
-                        node.SelectSingleNode("./ID_DIAG_CID_SEC").InnerText = xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToString.ToUpper & "']")("ID_DIAG_CID").InnerText
+                        node.SelectSingleNode("./ID_DIAG_CID_SEC").InnerText = xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
                     Else
                         node.SelectSingleNode("./ID_DIAG_CID_SEC").InnerText = ""
                     End If
@@ -530,12 +530,10 @@ Public Class frmDiagnostico
 
                     Dim strNome2 As XmlNode
                     Dim lst As New List(Of Integer)
-                    Dim ID_OK As Integer
                     ' The next ID is the highest ID across every appointment in the file plus one,
                     ' not a count. For example, IDs 3, 7, 5 sort to 3, 5, 7, giving 8. Each ID
                     ' text must be numeric to go into the Integer list.
                     For Each strNome2 In doc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO")
-                        ID_OK = strNome2("ID").InnerText
                         lst.Add(strNome2("ID").InnerText)
                     Next
 
@@ -560,7 +558,7 @@ Public Class frmDiagnostico
                     Dim xDocc As New XmlDocument With {.XmlResolver = Nothing}
                     xDocc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                     If txtCidPrinc.Text <> "" Then
-                        idCidPrincVal.InnerText = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToString.ToUpper & "']")("ID_DIAG_CID").InnerText
+                        idCidPrincVal.InnerText = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
                     Else
                         idCidPrincVal.InnerText = ""
                     End If
@@ -568,7 +566,7 @@ Public Class frmDiagnostico
                     Dim xDocc2 As New XmlDocument With {.XmlResolver = Nothing}
                     xDocc2.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                     If txtCidSec.Text <> "" Then
-                        idCidSecVal.InnerText = xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToString.ToUpper & "']")("ID_DIAG_CID").InnerText
+                        idCidSecVal.InnerText = xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
                     Else
                         idCidSecVal.InnerText = ""
                     End If
@@ -612,7 +610,6 @@ Public Class frmDiagnostico
             Else
                 'REALIZA A GRAVAÇÃO DO ARQUIVO XML
 
-                Dim txtWriter As New XmlDocument
                 ' First record for any appointment: the root and one DIAGNOSTICO are written in
                 ' UTF-8 to memory, then encrypted into the file in the same way as the other paths.
                 Dim textoXml As New MemoryStream
@@ -635,7 +632,7 @@ Public Class frmDiagnostico
                 Dim xDocc As New XmlDocument With {.XmlResolver = Nothing}
                 xDocc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                 If txtCidPrinc.Text <> "" Then
-                    strNome.WriteElementString("ID_DIAG_CID_PRINC", xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToString.ToUpper & "']")("ID_DIAG_CID").InnerText)
+                    strNome.WriteElementString("ID_DIAG_CID_PRINC", xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText)
                 Else
                     strNome.WriteElementString("ID_DIAG_CID_PRINC", "")
                 End If
@@ -643,7 +640,7 @@ Public Class frmDiagnostico
                 Dim xDocc2 As New XmlDocument With {.XmlResolver = Nothing}
                 xDocc2.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                 If txtCidSec.Text <> "" Then
-                    strNome.WriteElementString("ID_DIAG_CID_SEC", xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToString.ToUpper & "']")("ID_DIAG_CID").InnerText)
+                    strNome.WriteElementString("ID_DIAG_CID_SEC", xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText)
                 Else
                     strNome.WriteElementString("ID_DIAG_CID_SEC", "")
                 End If
@@ -832,19 +829,19 @@ Public Class frmDiagnostico
             Next
         ElseIf _tipoCid = "Principal" Then
             For Each strNome As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
-                If strNome("COD_DIAG_CID").InnerText.ToString.ToUpper.IndexOf(txtCidPrinc.Text.ToString.ToUpper) <> -1 Then
+                If strNome("COD_DIAG_CID").InnerText.ToString.ToUpper.IndexOf(txtCidPrinc.Text.ToUpper) <> -1 Then
                     lst.Add(strNome)
                 End If
-                If strNome("DESCR").InnerText.ToString.ToUpper.IndexOf(txtCidPrinc.Text.ToString.ToUpper) <> -1 Then
+                If strNome("DESCR").InnerText.ToString.ToUpper.IndexOf(txtCidPrinc.Text.ToUpper) <> -1 Then
                     lst.Add(strNome)
                 End If
             Next
         ElseIf _tipoCid = "Secundario" Then
             For Each strNome As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
-                If strNome("COD_DIAG_CID").InnerText.ToString.ToUpper.IndexOf(txtCidSec.Text.ToString.ToUpper) <> -1 Then
+                If strNome("COD_DIAG_CID").InnerText.ToString.ToUpper.IndexOf(txtCidSec.Text.ToUpper) <> -1 Then
                     lst.Add(strNome)
                 End If
-                If strNome("DESCR").InnerText.ToString.ToUpper.IndexOf(txtCidSec.Text.ToString.ToUpper) <> -1 Then
+                If strNome("DESCR").InnerText.ToString.ToUpper.IndexOf(txtCidSec.Text.ToUpper) <> -1 Then
                     lst.Add(strNome)
                 End If
             Next

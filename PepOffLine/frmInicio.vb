@@ -188,7 +188,7 @@ Public Class frmInicio
                     Dim servicoPep As New WsPepOffline.Service
                     ' An exception here, including one from the service test, is handled by the
                     ' Catch below. That Catch decides whether to keep polling.
-                    Dim online As Boolean = servicoPep.TestarWebService()
+                    servicoPep.TestarWebService()
                     Threading.Thread.Sleep(1)
                     Me.Invoke(Sub()
                                   Label5.Location = New Point(4, 22)

@@ -5,10 +5,8 @@ Public Class frmLerXML
         OpenFileDialog.Title = "Abrir Como"
         OpenFileDialog.FileName = "Nome Arquivo"
         OpenFileDialog.Filter = "Arquivo Xml (*.xml)|*.xml"
-        Dim xml As String = OpenFileDialog.FileName
-        Dim resultado As DialogResult
         Dim strArquivo As String
-        resultado = OpenFileDialog.ShowDialog
+        OpenFileDialog.ShowDialog()
         strArquivo = OpenFileDialog.FileName
         If strArquivo.IndexOf(".xml", StringComparison.OrdinalIgnoreCase) <> -1 Then
             Me.TextBox1.Text = strArquivo

@@ -203,11 +203,6 @@ Public Class frmTodasConsultas
                                     s.Append(ControlChars.Cr)
                                 End If
 
-                                Dim textoPadradoModelar As New StringBuilder
-                                For cont As Integer = 0 To 60
-                                    textoPadradoModelar.Append(" ")
-                                Next
-
                                 s.Append(razaoSocialNode.Item("DESCR_QUESTAO").InnerText)
                                 ' Item returns Nothing only when the child element is absent, so
                                 ' DESCR is used only for rows without VLR_INIC; an empty VLR_INIC
@@ -475,11 +470,6 @@ Public Class frmTodasConsultas
                             Dim razaoSocialNode = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Item(razaoAtual)
 
                             If Not IsNothing(razaoSocialNode) Then
-                                Dim textoPadradoModelar As New StringBuilder
-                                For cont As Integer = 0 To 60
-                                    textoPadradoModelar.Append(" ")
-                                Next
-
                                 s.Append(razaoSocialNode.Item("DESCR_QUESTAO").InnerText)
                                 s.Append(razaoSocialNode.Item("DESCR").InnerText & vbCr)
                             End If
