@@ -210,7 +210,7 @@ Public Class Funcao
         End Try
         
     End Sub
-    Public Function getDiaSemana(ByVal mes As Integer) As String
+    Public Function getDiaSemana(ByVal diaSemana As Integer) As String
         Dim nomesDias As New List(Of String)
         nomesDias.Add("Domingo")
         nomesDias.Add("Segunda-Feira")
@@ -219,7 +219,7 @@ Public Class Funcao
         nomesDias.Add("Quinta-Feira")
         nomesDias.Add("Sexta-Feira")
         nomesDias.Add("Sábado")
-        Return nomesDias.Item(mes)
+        Return nomesDias.Item(diaSemana)
     End Function
 
     Public Shared Sub downloadPepOffline(ByVal pathInstalador As String, ByVal webBrowser As WebBrowser)

@@ -26,11 +26,11 @@ Public Class frmAnamnese
         Dim conteudoEncriptado As New StringBuilder
         conteudoEncriptado.Append(File.ReadAllText(nomeArquivoXML))
         'DESCRIPTOGRAFAR ARQUIVO
-        Dim conteudoDescriptiografado As New StringBuilder
-        conteudoDescriptiografado.Append(fx.DecryptXML(conteudoEncriptado, ConfigurationManager.AppSettings("chave")))
+        Dim conteudoDescriptografado As New StringBuilder
+        conteudoDescriptografado.Append(fx.DecryptXML(conteudoEncriptado, ConfigurationManager.AppSettings("chave")))
         ' Without a resolver, external DTDs and entities in the decrypted XML are not fetched.
         xmlDoc.XmlResolver = Nothing
-        xmlDoc.LoadXml(conteudoDescriptiografado.ToString())
+        xmlDoc.LoadXml(conteudoDescriptografado.ToString())
         'CRIAR O DATATABLE
         Dim dt As DataTable
         dt = New DataTable()
@@ -261,12 +261,12 @@ Public Class frmAnamnese
                     ' The button cell passes the raw DT_ATEND_ORDER value from hidden column 4.
                     Dim idProduProntu As String = dgvHistCons.Rows(e.RowIndex).Cells(0).Value
                     Dim dataAtendimento As String = dgvHistCons.Rows(e.RowIndex).Cells(4).Value
-                    Dim frmTodasConsultasx As New frmTodasConsultas
-                    frmTodasConsultasx.idProntuPac = idProduProntu
-                    frmTodasConsultasx.idPessoa = idPessoa
-                    frmTodasConsultasx.dataAtendimento = dataAtendimento
-                    frmTodasConsultasx.paciente = paciente
-                    frmTodasConsultasx.ShowDialog(Me)
+                    Dim frm As New frmTodasConsultas
+                    frm.idProntuPac = idProduProntu
+                    frm.idPessoa = idPessoa
+                    frm.dataAtendimento = dataAtendimento
+                    frm.paciente = paciente
+                    frm.ShowDialog(Me)
 
                 End If
             End If
@@ -286,12 +286,12 @@ Public Class frmAnamnese
                 ' value the button cell sends.
                 Dim dataAtendimento As String = dgvHistCons.Rows(e.RowIndex).Cells(1).Value
 
-                Dim frmTodasConsultasx As New frmTodasConsultas
-                frmTodasConsultasx.idProntuPac = idProduProntu
-                frmTodasConsultasx.idPessoa = idPessoa
-                frmTodasConsultasx.dataAtendimento = dataAtendimento
-                frmTodasConsultasx.paciente = paciente
-                frmTodasConsultasx.ShowDialog(Me)
+                Dim frm As New frmTodasConsultas
+                frm.idProntuPac = idProduProntu
+                frm.idPessoa = idPessoa
+                frm.dataAtendimento = dataAtendimento
+                frm.paciente = paciente
+                frm.ShowDialog(Me)
 
             End If
 
@@ -306,12 +306,12 @@ Public Class frmAnamnese
             Dim idProduProntu As String = Nothing
             Dim dataAtendimento As String = Nothing
 
-            Dim frmTodasConsultasx As New frmTodasConsultas
-            frmTodasConsultasx.idProntuPac = idProduProntu
-            frmTodasConsultasx.idPessoa = idPessoa
-            frmTodasConsultasx.dataAtendimento = dataAtendimento
-            frmTodasConsultasx.paciente = paciente
-            frmTodasConsultasx.ShowDialog(Me)
+            Dim frm As New frmTodasConsultas
+            frm.idProntuPac = idProduProntu
+            frm.idPessoa = idPessoa
+            frm.dataAtendimento = dataAtendimento
+            frm.paciente = paciente
+            frm.ShowDialog(Me)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)

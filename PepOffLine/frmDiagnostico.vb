@@ -197,8 +197,8 @@ Public Class frmDiagnostico
     ''' </summary>
     Private Sub ListarDiagnostico()
         If File.Exists(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml") Then
-            Dim t = File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
-            If t = "" Then
+            Dim conteudo = File.ReadAllText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
+            If conteudo = "" Then
                 IO.File.Delete(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diagnostico.xml")
             End If
         End If
@@ -212,7 +212,7 @@ Public Class frmDiagnostico
             Dim txtDecrypt As New StringBuilder
             txtDecrypt.Append(f.DecryptXML(txtEncrypt, ConfigurationManager.AppSettings("chave")))
             xDoc.LoadXml(txtDecrypt.ToString)
-            Dim strNome As XmlNode
+            Dim noDiagnostico As XmlNode
             Dim col As DataGridViewImageColumn
 
             Dim dt As New DataTable
@@ -224,16 +224,16 @@ Public Class frmDiagnostico
             dt.Columns.Add("ID", GetType(Integer))
             Dim dr As DataRow
 
-            For Each strNome In xDoc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" & idAgenda.ToString & "]")
+            For Each noDiagnostico In xDoc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO[ID_AGENDA=" & idAgenda.ToString & "]")
                 dr = dt.NewRow
-                dr(0) = strNome("CIDPRINCIPAL").InnerText
-                dr(1) = strNome("CIDSECUNDARIO").InnerText
-                dr(2) = strNome("CIDPRINCIPALDESC").InnerText
-                dr(3) = strNome("CIDSECUNDARIODESC").InnerText
-                dr(4) = strNome("DESCRICAO").InnerText
+                dr(0) = noDiagnostico("CIDPRINCIPAL").InnerText
+                dr(1) = noDiagnostico("CIDSECUNDARIO").InnerText
+                dr(2) = noDiagnostico("CIDPRINCIPALDESC").InnerText
+                dr(3) = noDiagnostico("CIDSECUNDARIODESC").InnerText
+                dr(4) = noDiagnostico("DESCRICAO").InnerText
                 ' The ID column is typed Integer, so the ID element's text must be numeric. A
                 ' missing child element makes the indexer return Nothing and throws.
-                dr(5) = strNome("ID").InnerText
+                dr(5) = noDiagnostico("ID").InnerText
                 dt.Rows.Add(dr)
             Next
             dgvDiag.DataSource = dt
@@ -455,20 +455,20 @@ Public Class frmDiagnostico
                     node.SelectSingleNode("./DATA_INI_PRONTU").InnerText = Date.Now.ToString("dd/MM/yyyy HH:mm:ss")
                     node.SelectSingleNode("./DATA_FIM_PRONTU").InnerText = Date.Now.ToString("dd/MM/yyyy HH:mm:ss")
 
-                    Dim xDocc As New XmlDocument With {.XmlResolver = Nothing}
-                    xDocc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
+                    Dim xDocCidPrinc As New XmlDocument With {.XmlResolver = Nothing}
+                    xDocCidPrinc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                     If txtCidPrinc.Text <> "" Then
                         ' Stores the catalogue's ID_DIAG_CID next to the code. An empty code
                         ' stores an empty id.
-                        node.SelectSingleNode("./ID_DIAG_CID_PRINC").InnerText = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
+                        node.SelectSingleNode("./ID_DIAG_CID_PRINC").InnerText = xDocCidPrinc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
                     Else
                         node.SelectSingleNode("./ID_DIAG_CID_PRINC").InnerText = ""
                     End If
 
-                    Dim xDocc2 As New XmlDocument With {.XmlResolver = Nothing}
-                    xDocc2.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
+                    Dim xDocCidSec As New XmlDocument With {.XmlResolver = Nothing}
+                    xDocCidSec.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                     If txtCidSec.Text <> "" Then
-                        node.SelectSingleNode("./ID_DIAG_CID_SEC").InnerText = xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
+                        node.SelectSingleNode("./ID_DIAG_CID_SEC").InnerText = xDocCidSec.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
                     Else
                         node.SelectSingleNode("./ID_DIAG_CID_SEC").InnerText = ""
                     End If
@@ -478,17 +478,17 @@ Public Class frmDiagnostico
                     ' always decrypt before LoadXml.
 
                     '####CRIPTOGRAFIA####
-                    Dim txtEncrypt2 As New StringBuilder
-                    txtEncrypt2.Append(doc.OuterXml)
-                    Dim txt2 As New StringBuilder
-                    txt2.Append(f.EncryptXML(txtEncrypt2, ConfigurationManager.AppSettings("chave")))
-                    Dim arquivo2 As StreamWriter
+                    Dim txtXml As New StringBuilder
+                    txtXml.Append(doc.OuterXml)
+                    Dim txtCriptografado As New StringBuilder
+                    txtCriptografado.Append(f.EncryptXML(txtXml, ConfigurationManager.AppSettings("chave")))
+                    Dim arquivo As StreamWriter
                     ' The forward slash reaches the same file as the backslash path read above,
                     ' because Windows accepts both separators.
-                    arquivo2 = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
-                    arquivo2.Write(txt2.ToString)
-                    arquivo2.Flush()
-                    arquivo2.Close()
+                    arquivo = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
+                    arquivo.Write(txtCriptografado.ToString)
+                    arquivo.Flush()
+                    arquivo.Close()
 
                 Else
 
@@ -528,13 +528,13 @@ Public Class frmDiagnostico
                     idEmpresaSistVal = doc.CreateElement("ID_EMPRESA_SIST")
                     idUsuarioSistVal = doc.CreateElement("ID_USR_SIST")
 
-                    Dim strNome2 As XmlNode
+                    Dim noDiagnostico As XmlNode
                     Dim lst As New List(Of Integer)
                     ' The next ID is the highest ID across every appointment in the file plus one,
                     ' not a count. For example, IDs 3, 7, 5 sort to 3, 5, 7, giving 8. Each ID
                     ' text must be numeric to go into the Integer list.
-                    For Each strNome2 In doc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO")
-                        lst.Add(strNome2("ID").InnerText)
+                    For Each noDiagnostico In doc.SelectNodes("/PEPOFFLINE/DIAGNOSTICO")
+                        lst.Add(noDiagnostico("ID").InnerText)
                     Next
 
                     Dim intId As Integer
@@ -555,18 +555,18 @@ Public Class frmDiagnostico
                     dtIniProntu.InnerText = Date.Now.ToString("dd/MM/yyyy HH:mm:ss")
                     dtFimProntu.InnerText = Date.Now.ToString("dd/MM/yyyy HH:mm:ss")
 
-                    Dim xDocc As New XmlDocument With {.XmlResolver = Nothing}
-                    xDocc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
+                    Dim xDocCidPrinc As New XmlDocument With {.XmlResolver = Nothing}
+                    xDocCidPrinc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                     If txtCidPrinc.Text <> "" Then
-                        idCidPrincVal.InnerText = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
+                        idCidPrincVal.InnerText = xDocCidPrinc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
                     Else
                         idCidPrincVal.InnerText = ""
                     End If
 
-                    Dim xDocc2 As New XmlDocument With {.XmlResolver = Nothing}
-                    xDocc2.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
+                    Dim xDocCidSec As New XmlDocument With {.XmlResolver = Nothing}
+                    xDocCidSec.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                     If txtCidSec.Text <> "" Then
-                        idCidSecVal.InnerText = xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
+                        idCidSecVal.InnerText = xDocCidSec.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText
                     Else
                         idCidSecVal.InnerText = ""
                     End If
@@ -594,15 +594,15 @@ Public Class frmDiagnostico
                     doc.SelectSingleNode("/PEPOFFLINE").AppendChild(elem)
 
                     '####CRIPTOGRAFIA####
-                    Dim txtEncrypt2 As New StringBuilder
-                    txtEncrypt2.Append(doc.OuterXml)
-                    Dim txt2 As New StringBuilder
-                    txt2.Append(f.EncryptXML(txtEncrypt2, ConfigurationManager.AppSettings("chave")))
-                    Dim arquivo2 As StreamWriter
-                    arquivo2 = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
-                    arquivo2.Write(txt2.ToString)
-                    arquivo2.Flush()
-                    arquivo2.Close()
+                    Dim txtXml As New StringBuilder
+                    txtXml.Append(doc.OuterXml)
+                    Dim txtCriptografado As New StringBuilder
+                    txtCriptografado.Append(f.EncryptXML(txtXml, ConfigurationManager.AppSettings("chave")))
+                    Dim arquivo As StreamWriter
+                    arquivo = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
+                    arquivo.Write(txtCriptografado.ToString)
+                    arquivo.Flush()
+                    arquivo.Close()
                     ' From now on this form updates the node it just appended instead of adding
                     ' another.
                     alt = 1
@@ -613,57 +613,57 @@ Public Class frmDiagnostico
                 ' First record for any appointment: the root and one DIAGNOSTICO are written in
                 ' UTF-8 to memory, then encrypted into the file in the same way as the other paths.
                 Dim textoXml As New MemoryStream
-                Dim strNome As XmlTextWriter = New XmlTextWriter(textoXml, New System.Text.UTF8Encoding(False))
-                strNome.WriteStartDocument()
-                strNome.WriteStartElement("PEPOFFLINE")
-                strNome.WriteStartElement("DIAGNOSTICO")
-                strNome.WriteElementString("ID", "1")
-                strNome.WriteElementString("ID_AGENDA", _idAgenda.ToString)
-                strNome.WriteElementString("ID_PESSOA", _idPessoa.ToString)
-                strNome.WriteElementString("DESCRICAO", txtDiagnostico.Text.ToUpper)
-                strNome.WriteElementString("CIDPRINCIPAL", txtCidPrinc.Text)
-                strNome.WriteElementString("CIDSECUNDARIO", txtCidSec.Text)
-                strNome.WriteElementString("CIDPRINCIPALDESC", TextBox1.Text)
-                strNome.WriteElementString("CIDSECUNDARIODESC", TextBox2.Text)
+                Dim escritor As XmlTextWriter = New XmlTextWriter(textoXml, New System.Text.UTF8Encoding(False))
+                escritor.WriteStartDocument()
+                escritor.WriteStartElement("PEPOFFLINE")
+                escritor.WriteStartElement("DIAGNOSTICO")
+                escritor.WriteElementString("ID", "1")
+                escritor.WriteElementString("ID_AGENDA", _idAgenda.ToString)
+                escritor.WriteElementString("ID_PESSOA", _idPessoa.ToString)
+                escritor.WriteElementString("DESCRICAO", txtDiagnostico.Text.ToUpper)
+                escritor.WriteElementString("CIDPRINCIPAL", txtCidPrinc.Text)
+                escritor.WriteElementString("CIDSECUNDARIO", txtCidSec.Text)
+                escritor.WriteElementString("CIDPRINCIPALDESC", TextBox1.Text)
+                escritor.WriteElementString("CIDSECUNDARIODESC", TextBox2.Text)
 
-                strNome.WriteElementString("DATA_INI_PRONTU", Date.Now.ToString("dd/MM/yyyy HH:mm:ss"))
-                strNome.WriteElementString("DATA_FIM_PRONTU", Date.Now.ToString("dd/MM/yyyy HH:mm:ss"))
+                escritor.WriteElementString("DATA_INI_PRONTU", Date.Now.ToString("dd/MM/yyyy HH:mm:ss"))
+                escritor.WriteElementString("DATA_FIM_PRONTU", Date.Now.ToString("dd/MM/yyyy HH:mm:ss"))
 
-                Dim xDocc As New XmlDocument With {.XmlResolver = Nothing}
-                xDocc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
+                Dim xDocCidPrinc As New XmlDocument With {.XmlResolver = Nothing}
+                xDocCidPrinc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                 If txtCidPrinc.Text <> "" Then
-                    strNome.WriteElementString("ID_DIAG_CID_PRINC", xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText)
+                    escritor.WriteElementString("ID_DIAG_CID_PRINC", xDocCidPrinc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidPrinc.Text.ToUpper & "']")("ID_DIAG_CID").InnerText)
                 Else
-                    strNome.WriteElementString("ID_DIAG_CID_PRINC", "")
+                    escritor.WriteElementString("ID_DIAG_CID_PRINC", "")
                 End If
 
-                Dim xDocc2 As New XmlDocument With {.XmlResolver = Nothing}
-                xDocc2.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
+                Dim xDocCidSec As New XmlDocument With {.XmlResolver = Nothing}
+                xDocCidSec.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
                 If txtCidSec.Text <> "" Then
-                    strNome.WriteElementString("ID_DIAG_CID_SEC", xDocc2.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText)
+                    escritor.WriteElementString("ID_DIAG_CID_SEC", xDocCidSec.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & txtCidSec.Text.ToUpper & "']")("ID_DIAG_CID").InnerText)
                 Else
-                    strNome.WriteElementString("ID_DIAG_CID_SEC", "")
+                    escritor.WriteElementString("ID_DIAG_CID_SEC", "")
                 End If
 
-                strNome.WriteElementString("ID_INSTAL", _idInstal.ToString)
-                strNome.WriteElementString("ID_PRESTADOR", _idPrestador.ToString)
-                strNome.WriteElementString("ID_EMPRESA_SIST", perfil.idEmpresaSist)
-                strNome.WriteElementString("ID_USR_SIST", perfil.idUsrSist)
-                strNome.WriteEndElement()
-                strNome.WriteEndElement()
-                strNome.WriteEndDocument()
-                strNome.Flush()
-                strNome.Close()
+                escritor.WriteElementString("ID_INSTAL", _idInstal.ToString)
+                escritor.WriteElementString("ID_PRESTADOR", _idPrestador.ToString)
+                escritor.WriteElementString("ID_EMPRESA_SIST", perfil.idEmpresaSist)
+                escritor.WriteElementString("ID_USR_SIST", perfil.idUsrSist)
+                escritor.WriteEndElement()
+                escritor.WriteEndElement()
+                escritor.WriteEndDocument()
+                escritor.Flush()
+                escritor.Close()
                 Dim f As New BLL.Funcao
-                Dim txtEncrypt2 As New StringBuilder
-                txtEncrypt2.Append(System.Text.Encoding.UTF8.GetString(textoXml.ToArray()))
-                Dim txt2 As New StringBuilder
-                txt2.Append(f.EncryptXML(txtEncrypt2, ConfigurationManager.AppSettings("chave")))
-                Dim arquivo2 As StreamWriter
-                arquivo2 = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
-                arquivo2.Write(txt2.ToString)
-                arquivo2.Flush()
-                arquivo2.Close()
+                Dim txtXml As New StringBuilder
+                txtXml.Append(System.Text.Encoding.UTF8.GetString(textoXml.ToArray()))
+                Dim txtCriptografado As New StringBuilder
+                txtCriptografado.Append(f.EncryptXML(txtXml, ConfigurationManager.AppSettings("chave")))
+                Dim arquivo As StreamWriter
+                arquivo = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
+                arquivo.Write(txtCriptografado.ToString)
+                arquivo.Flush()
+                arquivo.Close()
                 ' Same as after an append: further saves on this form update the new record.
                 alt = 1
             End If
@@ -751,9 +751,9 @@ Public Class frmDiagnostico
         Dim xDoc As New XmlDocument With {.XmlResolver = Nothing}
         xDoc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
         Dim lst As New List(Of Xml.XmlNode)
-        For Each strNome As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
-            If strNome("COD_DIAG_CID").InnerText.ToString.ToUpper.IndexOf(valor.ToUpper) <> -1 Or strNome("DESCR").InnerText.ToString.ToUpper.IndexOf(valor.ToUpper) <> -1 Then
-                lst.Add(strNome)
+        For Each noCid As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
+            If noCid("COD_DIAG_CID").InnerText.ToUpper.IndexOf(valor.ToUpper) <> -1 Or noCid("DESCR").InnerText.ToUpper.IndexOf(valor.ToUpper) <> -1 Then
+                lst.Add(noCid)
             End If
         Next
 
@@ -768,15 +768,15 @@ Public Class frmDiagnostico
 
         ElseIf lst.Count = 1 Then
 
-            Dim xDocc As New XmlDocument With {.XmlResolver = Nothing}
-            xDocc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
+            Dim xDocCid As New XmlDocument With {.XmlResolver = Nothing}
+            xDocCid.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
             ' The code goes first: TextChanged on the code box clears the description box.
             If tipoCid = "Principal" Then
                 txtCidPrinc.Text = lst.Item(0)("COD_DIAG_CID").InnerText
-                TextBox1.Text = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & lst.Item(0)("COD_DIAG_CID").InnerText.ToString.ToUpper & "']")("DESCR").InnerText
+                TextBox1.Text = xDocCid.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & lst.Item(0)("COD_DIAG_CID").InnerText.ToUpper & "']")("DESCR").InnerText
             ElseIf tipoCid = "Secundario" Then
                 txtCidSec.Text = lst.Item(0)("COD_DIAG_CID").InnerText
-                TextBox2.Text = xDocc.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & lst.Item(0)("COD_DIAG_CID").InnerText.ToString.ToUpper & "']")("DESCR").InnerText
+                TextBox2.Text = xDocCid.SelectSingleNode("/ROWDATA/ROW[COD_DIAG_CID='" & lst.Item(0)("COD_DIAG_CID").InnerText.ToUpper & "']")("DESCR").InnerText
             End If
             pnlGroupButtons.Top = 213
             ' Returns the buttons panel to the position used when the picker is closed.
@@ -790,10 +790,10 @@ Public Class frmDiagnostico
             dt.Columns.Add("COD_DIAG_CID", GetType(String))
             dt.Columns.Add("DESCR", GetType(String))
             Dim dr As DataRow
-            For Each strNome As XmlNode In lst
+            For Each noCid As XmlNode In lst
                 dr = dt.NewRow
-                dr(0) = strNome("COD_DIAG_CID").InnerText
-                dr(1) = strNome("DESCR").InnerText
+                dr(0) = noCid("COD_DIAG_CID").InnerText
+                dr(1) = noCid("DESCR").InnerText
                 dt.Rows.Add(dr)
             Next
             dgvCid.DataSource = dt
@@ -820,29 +820,29 @@ Public Class frmDiagnostico
         Dim lst As New List(Of Xml.XmlNode)
 
         If _tipoCid = "Principal" And txtCidPrinc.Text = "" Then
-            For Each strNome As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
-                lst.Add(strNome)
+            For Each noCid As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
+                lst.Add(noCid)
             Next
         ElseIf _tipoCid = "Secundario" And txtCidSec.Text = "" Then
-            For Each strNome As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
-                lst.Add(strNome)
+            For Each noCid As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
+                lst.Add(noCid)
             Next
         ElseIf _tipoCid = "Principal" Then
-            For Each strNome As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
-                If strNome("COD_DIAG_CID").InnerText.ToString.ToUpper.IndexOf(txtCidPrinc.Text.ToUpper) <> -1 Then
-                    lst.Add(strNome)
+            For Each noCid As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
+                If noCid("COD_DIAG_CID").InnerText.ToUpper.IndexOf(txtCidPrinc.Text.ToUpper) <> -1 Then
+                    lst.Add(noCid)
                 End If
-                If strNome("DESCR").InnerText.ToString.ToUpper.IndexOf(txtCidPrinc.Text.ToUpper) <> -1 Then
-                    lst.Add(strNome)
+                If noCid("DESCR").InnerText.ToUpper.IndexOf(txtCidPrinc.Text.ToUpper) <> -1 Then
+                    lst.Add(noCid)
                 End If
             Next
         ElseIf _tipoCid = "Secundario" Then
-            For Each strNome As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
-                If strNome("COD_DIAG_CID").InnerText.ToString.ToUpper.IndexOf(txtCidSec.Text.ToUpper) <> -1 Then
-                    lst.Add(strNome)
+            For Each noCid As XmlNode In xDoc.SelectNodes("/ROWDATA/ROW")
+                If noCid("COD_DIAG_CID").InnerText.ToUpper.IndexOf(txtCidSec.Text.ToUpper) <> -1 Then
+                    lst.Add(noCid)
                 End If
-                If strNome("DESCR").InnerText.ToString.ToUpper.IndexOf(txtCidSec.Text.ToUpper) <> -1 Then
-                    lst.Add(strNome)
+                If noCid("DESCR").InnerText.ToUpper.IndexOf(txtCidSec.Text.ToUpper) <> -1 Then
+                    lst.Add(noCid)
                 End If
             Next
         End If
@@ -851,10 +851,10 @@ Public Class frmDiagnostico
         dt.Columns.Add("COD_DIAG_CID", GetType(String))
         dt.Columns.Add("DESCR", GetType(String))
         Dim dr As DataRow
-        For Each strNome As XmlNode In lst
+        For Each noCid As XmlNode In lst
             dr = dt.NewRow
-            dr(0) = strNome("COD_DIAG_CID").InnerText
-            dr(1) = strNome("DESCR").InnerText
+            dr(0) = noCid("COD_DIAG_CID").InnerText
+            dr(1) = noCid("DESCR").InnerText
             dt.Rows.Add(dr)
         Next
         dgvCid.DataSource = dt
@@ -986,15 +986,15 @@ Public Class frmDiagnostico
                         NodeToDelete.RemoveChild(nodeDiagnostico)
 
                         '####CRIPTOGRAFIA####
-                        Dim txtEncrypt2 As New StringBuilder
-                        txtEncrypt2.Append(doc.OuterXml)
-                        Dim txt2 As New StringBuilder
-                        txt2.Append(f.EncryptXML(txtEncrypt2, ConfigurationManager.AppSettings("chave")))
-                        Dim arquivo2 As StreamWriter
-                        arquivo2 = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
-                        arquivo2.Write(txt2.ToString)
-                        arquivo2.Flush()
-                        arquivo2.Close()
+                        Dim txtXml As New StringBuilder
+                        txtXml.Append(doc.OuterXml)
+                        Dim txtCriptografado As New StringBuilder
+                        txtCriptografado.Append(f.EncryptXML(txtXml, ConfigurationManager.AppSettings("chave")))
+                        Dim arquivo As StreamWriter
+                        arquivo = System.IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/diagnostico.xml")
+                        arquivo.Write(txtCriptografado.ToString)
+                        arquivo.Flush()
+                        arquivo.Close()
 
                         ListarDiagnostico()
                         LimparCampos()
@@ -1021,8 +1021,8 @@ Public Class frmDiagnostico
         Dim cc As New AutoCompleteStringCollection
         doc.Load(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "\diag_cid.xml")
 
-        For Each strNome As XmlNode In doc.SelectNodes("/ROWDATA/ROW")
-            cc.Add(strNome("COD_DIAG_CID").InnerText.ToString.ToUpper)
+        For Each noCid As XmlNode In doc.SelectNodes("/ROWDATA/ROW")
+            cc.Add(noCid("COD_DIAG_CID").InnerText.ToUpper)
         Next
         txtCidPrinc.AutoCompleteCustomSource = cc
         txtCidSec.AutoCompleteCustomSource = cc

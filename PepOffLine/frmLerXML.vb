@@ -21,9 +21,9 @@ Public Class frmLerXML
             sbXmlOriginal.Append(System.IO.File.ReadAllText(Me.TextBox1.Text))
 
             Dim oFuncao As New BLL.Funcao
-            Dim sbXmlCryptografado As New Text.StringBuilder
-            sbXmlCryptografado.Append(oFuncao.DecryptXML(sbXmlOriginal, System.Configuration.ConfigurationManager.AppSettings("chave")))
-            Me.TextBox2.Text = sbXmlCryptografado.ToString
+            Dim sbXmlDescriptografado As New Text.StringBuilder
+            sbXmlDescriptografado.Append(oFuncao.DecryptXML(sbXmlOriginal, System.Configuration.ConfigurationManager.AppSettings("chave")))
+            Me.TextBox2.Text = sbXmlDescriptografado.ToString
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Alerta", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try

@@ -111,7 +111,7 @@ Public Class frmTodasConsultas
 
             Dim temServico As Boolean = True
             Dim s As New StringBuilder
-            Dim pacienteNomePesquisar As String = ""
+            Dim ultimaDataEscrita As String = ""
             Dim dataAtendimentoNode As String
 
             'cic - capa do prontuario
@@ -138,10 +138,10 @@ Public Class frmTodasConsultas
 
                 For Each pacienteNode As XmlNode In xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/HISTPRODMES[ID_PESSOA=" & idPessoa & "]" & _
                                                                              "[ID_PROD_MED=" & cicNode.Item("ID_PROD_MED").InnerText & "]")
-                    ' pacienteNomePesquisar keeps the date of the last header written. Only the
+                    ' ultimaDataEscrita keeps the date of the last header written. Only the
                     ' first HISTPRODMES row per consultation is shown, and a later consultation
                     ' whose date text equals the last one written gets no header block at all.
-                    If pacienteNomePesquisar = dataAtendimentoNode And pacienteNomePesquisar <> "" Then
+                    If ultimaDataEscrita = dataAtendimentoNode And ultimaDataEscrita <> "" Then
                         Exit For
                     End If
 
@@ -176,13 +176,13 @@ Public Class frmTodasConsultas
 
                     End If
 
-                    pacienteNomePesquisar = dataAtendimentoNode
+                    ultimaDataEscrita = dataAtendimentoNode
                 Next
 
 
                 Dim temAnamnese As Boolean = True
-                For paciente As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "]").Count - 1
-                    Dim resAnamneseCapa = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "]").Item(paciente)
+                For anamneseAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "]").Count - 1
+                    Dim resAnamneseCapa = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "]").Item(anamneseAtual)
 
                     If Not IsNothing(resAnamneseCapa) Then
                         If temAnamnese Then
@@ -193,24 +193,24 @@ Public Class frmTodasConsultas
                             temAnamnese = False
                         End If
 
-                        For razaoAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
-                            Dim razaoSocialNode = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Item(razaoAtual)
+                        For questaoAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
+                            Dim questaoNode = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Item(questaoAtual)
 
-                            If Not IsNothing(razaoSocialNode) Then
+                            If Not IsNothing(questaoNode) Then
                                 ' The category heading is written once, before its first question.
-                                If razaoAtual = 0 And resAnamneseCapa.Item("CATEGORIA").InnerText <> "" Then
+                                If questaoAtual = 0 And resAnamneseCapa.Item("CATEGORIA").InnerText <> "" Then
                                     s.Append(vbCr & resAnamneseCapa.Item("CATEGORIA").InnerText)
                                     s.Append(ControlChars.Cr)
                                 End If
 
-                                s.Append(razaoSocialNode.Item("DESCR_QUESTAO").InnerText)
+                                s.Append(questaoNode.Item("DESCR_QUESTAO").InnerText)
                                 ' Item returns Nothing only when the child element is absent, so
                                 ' DESCR is used only for rows without VLR_INIC; an empty VLR_INIC
                                 ' still wins.
-                                If IsNothing(razaoSocialNode.Item("VLR_INIC")) Then
-                                    s.Append(razaoSocialNode.Item("DESCR").InnerText & vbCr)
+                                If IsNothing(questaoNode.Item("VLR_INIC")) Then
+                                    s.Append(questaoNode.Item("DESCR").InnerText & vbCr)
                                 Else
-                                    s.Append(razaoSocialNode.Item("VLR_INIC").InnerText & vbCr)
+                                    s.Append(questaoNode.Item("VLR_INIC").InnerText & vbCr)
                                 End If
                             End If
                         Next
@@ -219,7 +219,7 @@ Public Class frmTodasConsultas
                         ' the index becomes 1, Next makes it 2, and B follows. Rows of one
                         ' category must be adjacent in the file, or a category repeats and another
                         ' is skipped.
-                        paciente = paciente + xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
+                        anamneseAtual = anamneseAtual + xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & cicNode.Item("ID_PROD_MED").InnerText & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
 
                     End If
                 Next
@@ -361,9 +361,9 @@ Public Class frmTodasConsultas
                 listaSeleciona.Add(selecao)
             Next
 
-            For Each selecaType In listaSeleciona
-                RichTextBox1.SelectionStart = selecaType(0)
-                RichTextBox1.SelectionLength = selecaType(1)
+            For Each selecaoData In listaSeleciona
+                RichTextBox1.SelectionStart = selecaoData(0)
+                RichTextBox1.SelectionLength = selecaoData(1)
                 RichTextBox1.SelectionColor = Color.Blue
                 RichTextBox1.SelectionFont = New Font("Courier New", 12.75, FontStyle.Bold, GraphicsUnit.Point)
             Next
@@ -395,7 +395,7 @@ Public Class frmTodasConsultas
 
             Dim temServico As Boolean = True
             Dim s As New StringBuilder
-            Dim verVisulIdExecDhCpassDtAtend As Boolean = False
+            Dim consultaVisivel As Boolean = False
             ' Only consultations with this exact DT_ATEND_ORDER text, this ID_PROD_MED and
             ' executed by perfil.idPessoa are shown; the date is quoted and compared as text, the
             ' ids as numbers.
@@ -408,7 +408,7 @@ Public Class frmTodasConsultas
                     temServico = False
                     ' Set only when at least one consultation passed the filter; otherwise the
                     ' closing message is all that is shown.
-                    verVisulIdExecDhCpassDtAtend = True
+                    consultaVisivel = True
                 End If
 
                 s.Append(ControlChars.Cr)
@@ -449,9 +449,9 @@ Public Class frmTodasConsultas
                 ' The anamnese and the prescription below keep to rows of perfil.idUsrSist, in the
                 ' count and in the rows read alike.
                 Dim temAnamnese As Boolean = True
-                For paciente As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "]" & _
+                For anamneseAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "]" & _
                                                                             "[ID_USR_SIST=" & perfil.idUsrSist & "]").Count - 1
-                    Dim resAnamneseCapa = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "]").Item(paciente)
+                    Dim resAnamneseCapa = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "]").Item(anamneseAtual)
 
                     If Not IsNothing(resAnamneseCapa) Then
                         If temAnamnese Then
@@ -466,16 +466,16 @@ Public Class frmTodasConsultas
                             s.Append(vbCrLf)
                         End If
 
-                        For razaoAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
-                            Dim razaoSocialNode = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Item(razaoAtual)
+                        For questaoAtual As Integer = 0 To xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
+                            Dim questaoNode = xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Item(questaoAtual)
 
-                            If Not IsNothing(razaoSocialNode) Then
-                                s.Append(razaoSocialNode.Item("DESCR_QUESTAO").InnerText)
-                                s.Append(razaoSocialNode.Item("DESCR").InnerText & vbCr)
+                            If Not IsNothing(questaoNode) Then
+                                s.Append(questaoNode.Item("DESCR_QUESTAO").InnerText)
+                                s.Append(questaoNode.Item("DESCR").InnerText & vbCr)
                             End If
                         Next
                         ' Same skip as in the full history: rows of one category must be adjacent.
-                        paciente = paciente + xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
+                        anamneseAtual = anamneseAtual + xDocAnamnese.SelectNodes("/PEPOFFLINE/ANAMNESE/RESANAMNESE[ID_PRONTU_PAC=" & idProntuPac & "][ID_USR_SIST=" & perfil.idUsrSist & "][CATEGORIA='" & resAnamneseCapa.Item("CATEGORIA").InnerText & "']").Count - 1
                     End If
                 Next
 
@@ -553,7 +553,7 @@ Public Class frmTodasConsultas
 
             ' Reached with nothing written when no HISTCONSULTA passes all four filters, which
             ' includes a consultation executed by someone else.
-            If Not verVisulIdExecDhCpassDtAtend Then
+            If Not consultaVisivel Then
                 s.Append("ESTA CONSULTA NAO PODE SER VISUALIZADA POIS PERTENCE A OUTRO PRESTADOR")
             End If
 
@@ -610,9 +610,9 @@ Public Class frmTodasConsultas
                 listaSeleciona.Add(selecao)
             Next
 
-            For Each selecaType In listaSeleciona
-                RichTextBox1.SelectionStart = selecaType(0)
-                RichTextBox1.SelectionLength = selecaType(1)
+            For Each selecaoData In listaSeleciona
+                RichTextBox1.SelectionStart = selecaoData(0)
+                RichTextBox1.SelectionLength = selecaoData(1)
                 RichTextBox1.SelectionColor = Color.Blue
                 RichTextBox1.SelectionFont = New Font("Courier New", 12.75, FontStyle.Bold, GraphicsUnit.Point)
             Next
