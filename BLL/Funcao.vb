@@ -16,7 +16,7 @@ Public Class Funcao
             Dim noDESCR_PROCED_RESUMOCONSULTA As XmlNode
             Dim noTXT_RESUMOCONSULTA As XmlNode
             Dim noID_AGENDA_RESUMOCONSULTA As XmlNode
-            Dim noID_PRONTU_PAC_RESUMOCONSULTA As XmlNode
+            Dim noDT_ATEND As XmlNode
 
             Dim noID_PESSOA_PRODMED_RETORNO As XmlNode
             Dim noCOD_DIAG_CID_PRODMED_RETORNO As XmlNode
@@ -36,7 +36,7 @@ Public Class Funcao
             Dim noCATEGORIA_ANAMNESE As XmlNode
             Dim noVLR_INIC_ANAMNESE As XmlNode
             Dim noID_PROD_MED_EXAME_ANAMNESE As XmlNode
-            Dim noORDEM_ANAMNESE As XmlNode
+            Dim noDT_ATEND_ORDER As XmlNode
             Dim pathAnamnese As String
             Dim documentoXMLAnamnese As XmlDocument
             Dim objFuncao As Funcao
@@ -58,27 +58,27 @@ Public Class Funcao
             'HISTCONSULTA
             noVar = documentoXMLAnamnese.CreateElement("HISTCONSULTA")
             noID_PESSOA_PAC_RESUMO_CONSULTA = documentoXMLAnamnese.CreateElement("ID_PESSOA")
-            noID_PRONTU_PAC_RESUMOCONSULTA = documentoXMLAnamnese.CreateElement("DT_ATEND")
+            noDT_ATEND = documentoXMLAnamnese.CreateElement("DT_ATEND")
             noID_PRONTU_PAC_ANAMNESE = documentoXMLAnamnese.CreateElement("ID_PROD_MED")
-            noORDEM_ANAMNESE = documentoXMLAnamnese.CreateElement("DT_ATEND_ORDER")
+            noDT_ATEND_ORDER = documentoXMLAnamnese.CreateElement("DT_ATEND_ORDER")
 
             noID_PESSOA_PAC_RESUMO_CONSULTA.InnerText = idPessoaPac
-            noID_PRONTU_PAC_RESUMOCONSULTA.InnerText = Convert.ToDateTime(dtAtend).ToString("dd/MM/yyyy HH:mm")
+            noDT_ATEND.InnerText = Convert.ToDateTime(dtAtend).ToString("dd/MM/yyyy HH:mm")
             noID_PRONTU_PAC_ANAMNESE.InnerText = idProntuPac
-            noORDEM_ANAMNESE.InnerText = dtAtend
+            noDT_ATEND_ORDER.InnerText = dtAtend
 
 
             noVar.AppendChild(noID_PESSOA_PAC_RESUMO_CONSULTA)
-            noVar.AppendChild(noID_PRONTU_PAC_RESUMOCONSULTA)
+            noVar.AppendChild(noDT_ATEND)
             noVar.AppendChild(noID_PRONTU_PAC_ANAMNESE)
-            noVar.AppendChild(noORDEM_ANAMNESE)
+            noVar.AppendChild(noDT_ATEND_ORDER)
             noVar.AppendChild(documentoXMLAnamnese.CreateElement("ID_EXEC")).InnerText = idExec
             documentoXMLAnamnese.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(noVar)
 
             'HISTPRODMES
             noVar = documentoXMLAnamnese.CreateElement("HISTPRODMES")
             noID_PESSOA_PRODMED_RETORNO = documentoXMLAnamnese.CreateElement("ID_PESSOA")
-            noID_PRONTU_PAC_RESUMOCONSULTA = documentoXMLAnamnese.CreateElement("DT_ATEND_PAC")
+            noDT_ATEND = documentoXMLAnamnese.CreateElement("DT_ATEND_PAC")
             noNOME_SOLICIT_PRODMED_RETORNO = documentoXMLAnamnese.CreateElement("NOME_SOLICIT")
             noCOD_PRODMED_RETORNO = documentoXMLAnamnese.CreateElement("ID_PROD_MED")
             noCOD_DIAG_CID_PRODMED_RETORNO = documentoXMLAnamnese.CreateElement("COD_DIAG_CID_SOLICITACAO")
@@ -87,7 +87,7 @@ Public Class Funcao
             noID_AGENDA_RESUMOCONSULTA = documentoXMLAnamnese.CreateElement("ID_AGENDA")
 
             noID_PESSOA_PRODMED_RETORNO.InnerText = idPessoaPac
-            noID_PRONTU_PAC_RESUMOCONSULTA.InnerText = dtAtend
+            noDT_ATEND.InnerText = dtAtend
             noNOME_SOLICIT_PRODMED_RETORNO.InnerText = ""
             noCOD_PRODMED_RETORNO.InnerText = idProntuPac
             noCOD_DIAG_CID_PRODMED_RETORNO.InnerText = cidPrincipal
@@ -97,7 +97,7 @@ Public Class Funcao
 
 
             noVar.AppendChild(noID_PESSOA_PRODMED_RETORNO)
-            noVar.AppendChild(noID_PRONTU_PAC_RESUMOCONSULTA)
+            noVar.AppendChild(noDT_ATEND)
             noVar.AppendChild(noNOME_SOLICIT_PRODMED_RETORNO)
             noVar.AppendChild(noCOD_PRODMED_RETORNO)
             noVar.AppendChild(noCOD_DIAG_CID_PRODMED_RETORNO)

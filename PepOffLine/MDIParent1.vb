@@ -788,29 +788,29 @@ Public Class MDIParent1
 
             '3 - Inclusão do resumo da anamnese
             Dim resAna As Xml.XmlNode = newDoc.CreateElement("RESANAMNESE")
-            Dim idPessPac3 = newDoc.CreateElement("ID_PESSOA")
+            Dim idPessoaResAna = newDoc.CreateElement("ID_PESSOA")
             Dim descrQuestao = newDoc.CreateElement("DESCR_QUESTAO")
             Dim vlrInic = newDoc.CreateElement("VLR_INIC")
-            Dim idProntuPac1 = newDoc.CreateElement("ID_PRONTU_PAC")
+            Dim idProntuPacResAna = newDoc.CreateElement("ID_PRONTU_PAC")
             Dim categoria = newDoc.CreateElement("CATEGORIA")
 
-            idPessPac3.InnerText = idPessoaPac
+            idPessoaResAna.InnerText = idPessoaPac
             descrQuestao.InnerText = descrAnamnese
             vlrInic.InnerText = ""
-            idProntuPac1.InnerText = idProntuPac
+            idProntuPacResAna.InnerText = idProntuPac
             categoria.InnerText = ""
 
-            resAna.AppendChild(idPessPac3)
+            resAna.AppendChild(idPessoaResAna)
             resAna.AppendChild(descrQuestao)
             resAna.AppendChild(vlrInic)
-            resAna.AppendChild(idProntuPac1)
+            resAna.AppendChild(idProntuPacResAna)
             resAna.AppendChild(categoria)
 
             newDoc.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(resAna)
 
             '4 - Inclusão do retorno
             Dim retorno As Xml.XmlNode = newDoc.CreateElement("RETORNO")
-            Dim idPessoa6 = newDoc.CreateElement("ID_PESSOA")
+            Dim idPessoaRetorno = newDoc.CreateElement("ID_PESSOA")
             Dim tipo = newDoc.CreateElement("TIPO")
             Dim descr = newDoc.CreateElement("DESCR")
             Dim nomeItem = newDoc.CreateElement("NOME_ITEM")
@@ -819,7 +819,7 @@ Public Class MDIParent1
             Dim observacao = newDoc.CreateElement("OBS")
             Dim idProdMedPrescrica = newDoc.CreateElement("ID_PROD_MED_PRESCRICAO")
 
-            idPessoa6.InnerText = idPessoaPac
+            idPessoaRetorno.InnerText = idPessoaPac
             tipo.InnerText = ""
             descr.InnerText = ""
             nomeItem.InnerText = ""
@@ -829,7 +829,7 @@ Public Class MDIParent1
             idProdMedPrescrica.InnerText = idProntuPac
 
             newDoc.SelectSingleNode("/PEPOFFLINE/ANAMNESE").AppendChild(retorno)
-            retorno.AppendChild(idPessoa6)
+            retorno.AppendChild(idPessoaRetorno)
             retorno.AppendChild(tipo)
             retorno.AppendChild(descr)
             retorno.AppendChild(nomeItem)
@@ -844,7 +844,7 @@ Public Class MDIParent1
 
             '5 - Inclusão dos serviços de diagnóstico
             Dim servDiagTer As Xml.XmlNode = newDoc.CreateElement("SERVDIAGTER")
-            Dim idPessoa2 = newDoc.CreateElement("ID_PESSOA")
+            Dim idPessoaServDiagTer = newDoc.CreateElement("ID_PESSOA")
             Dim codProced = newDoc.CreateElement("COD_PROCED")
             Dim descrProced = newDoc.CreateElement("DESCR_PROCED")
             Dim txt = newDoc.CreateElement("TXT")
@@ -854,7 +854,7 @@ Public Class MDIParent1
             Dim descrDiagCidSecund = newDoc.CreateElement("DESCR_DIAG_CID_SECUNDARIO")
             Dim idProdMedExame = newDoc.CreateElement("ID_PROD_MED_EXAME")
 
-            idPessoa2.InnerText = idPessoaPac
+            idPessoaServDiagTer.InnerText = idPessoaPac
             codProced.InnerText = ""
             descrProced.InnerText = ""
             txt.InnerText = txtDiag
@@ -864,7 +864,7 @@ Public Class MDIParent1
             descrDiagCidSecund.InnerText = cidSecundarioDesc
             idProdMedExame.InnerText = idProntuPac
 
-            servDiagTer.AppendChild(idPessoa2)
+            servDiagTer.AppendChild(idPessoaServDiagTer)
             servDiagTer.AppendChild(codProced)
             servDiagTer.AppendChild(descrProced)
             servDiagTer.AppendChild(txt)

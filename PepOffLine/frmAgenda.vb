@@ -345,10 +345,10 @@ Public Class frmAgenda
             .Columns(13).Width = 57
 
             'adicionar link "Anamnese" coluna 14
-            Dim myCell As New DataGridViewLinkColumn
+            Dim colunaAnamnese As New DataGridViewLinkColumn
             ' Appended after the 14 text columns, so it is index 14. dgvAgenda_CellClick depends
             ' on 14 and 15 being the two link columns.
-            dgvAgenda.Columns.Add(myCell)
+            dgvAgenda.Columns.Add(colunaAnamnese)
 
             .Columns(14).HeaderText = ""
             .Columns(14).Name = "anamnese"
@@ -365,8 +365,8 @@ Public Class frmAgenda
             End With
 
             'adicionar link "Ficha do paciente" coluna 15
-            Dim myCell2 As New DataGridViewLinkColumn
-            dgvAgenda.Columns.Add(myCell2)
+            Dim colunaFicha As New DataGridViewLinkColumn
+            dgvAgenda.Columns.Add(colunaFicha)
 
             .Columns(15).HeaderText = ""
             .Columns(15).Name = "ficha_paciente"
@@ -420,12 +420,12 @@ Public Class frmAgenda
 
                     ' This is the first AGENDA in the whole file with this ID, not filtered by
                     ' date or location.
-                    Dim nType As Xml.XmlNode = docXML.SelectSingleNode("/PEPOFFLINE/AGENDA[ID_AGENDA=" & idAgenda.ToString & "]")
+                    Dim noAgenda As Xml.XmlNode = docXML.SelectSingleNode("/PEPOFFLINE/AGENDA[ID_AGENDA=" & idAgenda.ToString & "]")
 
-                    If Not IsNothing(nType) Then
+                    If Not IsNothing(noAgenda) Then
                         ' Only exactly "S" shows "Atendido"; any other value leaves the cell
                         ' empty.
-                        .Rows(i).Cells(13).Value = IIf(nType.Item("ATENDIDO").InnerText = "S", "Atendido", "")
+                        .Rows(i).Cells(13).Value = IIf(noAgenda.Item("ATENDIDO").InnerText = "S", "Atendido", "")
                     End If
                 End With
 

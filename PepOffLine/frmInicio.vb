@@ -358,10 +358,10 @@ Public Class frmInicio
             ' loaded doc.
             txtCrypt.Append(IO.File.ReadAllText(xmlDiagnostico))
 
-            Dim txtXML2 As New System.Text.StringBuilder
-            txtXML2.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+            Dim txtDecriptado As New System.Text.StringBuilder
+            txtDecriptado.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
 
-            doc.LoadXml(txtXML2.ToString())
+            doc.LoadXml(txtDecriptado.ToString())
             Dim cont As Integer = 0
             Dim textoFalha As New System.Text.StringBuilder
             Dim idProntuario As String = "0"
@@ -462,10 +462,10 @@ Public Class frmInicio
                         ' line with the disk.
                         txtCrypt.Append(IO.File.ReadAllText(xmlResumo))
 
-                        txtXML2 = New System.Text.StringBuilder
-                        txtXML2.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
+                        txtDecriptado = New System.Text.StringBuilder
+                        txtDecriptado.Append(bll_funcao.DecryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
 
-                        docResumo.LoadXml(txtXML2.ToString())
+                        docResumo.LoadXml(txtDecriptado.ToString())
                         ' If no summary has this ID_AGENDA, only the diagnosis is sent and cont
                         ' does not change.
                         Dim noResumo As Xml.XmlNode = docResumo.SelectSingleNode("/PEPOFFLINE/RESUMOCONSULTA[ID_AGENDA=" & idAgenda.ToString & "]")
@@ -480,9 +480,9 @@ Public Class frmInicio
                             Dim vlrFinal As String = ""
                             idAgenda = noResumo("ID_AGENDA").InnerText
 
-                            Dim descricao2 As String = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString
+                            Dim descricaoResumo As String = "IMPORTAÇÃO DE DADOS DO PEPOFFLINE - " & Date.Now.ToString
 
-                            retorno = servicoPep.InserirRespPac(idEmpresaSist, idUsrSistDiag, dtHoraResp, txtResumo, vlrFinal, idAgenda, idProntuario, descricao2)
+                            retorno = servicoPep.InserirRespPac(idEmpresaSist, idUsrSistDiag, dtHoraResp, txtResumo, vlrFinal, idAgenda, idProntuario, descricaoResumo)
 
                             ' cont counts summary inserts and picks the wording of the final
                             ' message: 0, 1 or more than 1.
@@ -513,11 +513,11 @@ Public Class frmInicio
                             Dim txtCriptografadoResumo As New System.Text.StringBuilder
                             txtCriptografadoResumo.Append(bll_funcao.EncryptXML(txtCrypt, ConfigurationManager.AppSettings("chave")))
 
-                            Dim gravador2 As IO.StreamWriter
-                            gravador2 = IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/resumoconsulta.xml")
-                            gravador2.Write(txtCriptografadoResumo.ToString())
-                            gravador2.Flush()
-                            gravador2.Close()
+                            Dim gravadorResumo As IO.StreamWriter
+                            gravadorResumo = IO.File.CreateText(Environment.GetEnvironmentVariable("LocalAppData") & ConfigurationManager.AppSettings("pathXML") & "/resumoconsulta.xml")
+                            gravadorResumo.Write(txtCriptografadoResumo.ToString())
+                            gravadorResumo.Flush()
+                            gravadorResumo.Close()
 
                             ' Only the "Medico" profile also writes the anamnesis locally.
                             If perfil.nivel = "Medico" Then

@@ -64,12 +64,7 @@ Public Class frmSolicSadt
         Dim filePath As String = Environment.GetEnvironmentVariable("LocalAppData") + System.Configuration.ConfigurationManager.AppSettings("pathXML") + "\grupo-procedimentos.xml"
 
         Dim xmlGrupoProced As New XmlDocument
-        Dim sb As New StringBuilder
-        Dim reader As String = System.IO.File.ReadAllText(filePath)
-
-
-        sb.Append(reader)
-        xmlGrupoProced.LoadXml(sb.ToString())
+        xmlGrupoProced.LoadXml(System.IO.File.ReadAllText(filePath))
 
         Dim dt As New DataTable
         dt.Columns.Add("DESCR", GetType(String))
@@ -104,11 +99,7 @@ Public Class frmSolicSadt
         Dim filePath As String = Environment.GetEnvironmentVariable("LocalAppData") + System.Configuration.ConfigurationManager.AppSettings("pathXML") + "\procedimentos.xml"
 
         Dim xmlProced As New XmlDocument
-        Dim sb As New StringBuilder
-        Dim reader As String = System.IO.File.ReadAllText(filePath)
-
-        sb.Append(reader)
-        xmlProced.LoadXml(sb.ToString())
+        xmlProced.LoadXml(System.IO.File.ReadAllText(filePath))
 
         Dim consulta As XmlNodeList = Nothing
 
@@ -116,11 +107,11 @@ Public Class frmSolicSadt
         ' description. contains() is case-sensitive, and the search box forces upper case.
         If IsNumeric(txtBuscaProced.Text) Then
 
-            consulta = xmlProced.SelectNodes("/ROWDATA/ROW[COD_TIPO_NIVEL_PROCED='" & System.Configuration.ConfigurationManager.AppSettings("nivelProced").ToString() & "'][IND_INATIVO='N'][COD_PROCED[contains(.," & XPathLiteral(txtBuscaProced.Text) & ")]]")
+            consulta = xmlProced.SelectNodes("/ROWDATA/ROW[COD_TIPO_NIVEL_PROCED='" & System.Configuration.ConfigurationManager.AppSettings("nivelProced") & "'][IND_INATIVO='N'][COD_PROCED[contains(.," & XPathLiteral(txtBuscaProced.Text) & ")]]")
 
         Else
 
-            consulta = xmlProced.SelectNodes("/ROWDATA/ROW[COD_TIPO_NIVEL_PROCED='" & System.Configuration.ConfigurationManager.AppSettings("nivelProced").ToString() & "'][IND_INATIVO='N'][DESCR[contains(.," & XPathLiteral(txtBuscaProced.Text) & ")]]")
+            consulta = xmlProced.SelectNodes("/ROWDATA/ROW[COD_TIPO_NIVEL_PROCED='" & System.Configuration.ConfigurationManager.AppSettings("nivelProced") & "'][IND_INATIVO='N'][DESCR[contains(.," & XPathLiteral(txtBuscaProced.Text) & ")]]")
 
         End If
 
