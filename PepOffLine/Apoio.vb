@@ -3,7 +3,6 @@ Public Class Apoio
     Public Shared Sub FormOpen(ByVal Unique As Boolean, ByVal FormName As Form, ByVal ParentForm As Form, ByVal WindowState As FormWindowState)
         Dim Verifica As Boolean = False
         If Unique Then
-            Dim Controle As New System.Windows.Forms.ToolTip
             For i As Integer = 0 To ParentForm.MdiChildren.Length - 1
                 ' Matches by Name, so another instance with the same Name counts as open; then the
                 ' passed form is not shown or activated.
@@ -43,8 +42,8 @@ Public Class Apoio
         Next
     End Sub
 
-    Public Shared Sub HabilitaObjeto(ByVal ParentControm As Control)
-        For Each objeto As Control In ParentControm.Controls
+    Public Shared Sub HabilitaObjeto(ByVal ParentControl As Control)
+        For Each objeto As Control In ParentControl.Controls
             ' A disabled control is enabled, and its children are visited too.
             If Not objeto.Enabled Then
                 objeto.Enabled = True
