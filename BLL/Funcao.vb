@@ -271,26 +271,22 @@ Public Class Funcao
         Dim ms As IO.MemoryStream
         Dim ResultString As String
 
-        Try
-            'Cria o objeto DES
-            Desproviderc = New Security.Cryptography.DESCryptoServiceProvider
+        ' A wrong key or a damaged file reaches the caller as the error it is.
+        'Cria o objeto DES
+        Desproviderc = New Security.Cryptography.DESCryptoServiceProvider
 
-            'Associa o texto a ser Descriptografado na Varial Byte
-            ByteArray = Convert.FromBase64String(XMLSTR.ToString)
-            'Cria um espaço para o tamanho da informação a ser Descriptografado
-            ms = New IO.MemoryStream
-            'Cria o Objeto auxiliar para Descriptografar
-            CryptoS = New Security.Cryptography.CryptoStream(ms, Desproviderc.CreateDecryptor(KeyV, rgbIV), Security.Cryptography.CryptoStreamMode.Write)
-            'Escreve a Informação Criptografada no Objeto criado sem criptografar(ms)
-            CryptoS.Write(ByteArray, 0, ByteArray.Length)
-            'Trecho necessario para finalizar o processo de Descriptografia.
-            CryptoS.FlushFinalBlock()
-            'Passa a informação Descriptografada
-            ResultString = Text.Encoding.UTF8.GetString(ms.ToArray)
-        Catch ex As Exception
-            ' A wrong key or a damaged file reaches the caller as the error it is.
-            Throw
-        End Try
+        'Associa o texto a ser Descriptografado na Varial Byte
+        ByteArray = Convert.FromBase64String(XMLSTR.ToString)
+        'Cria um espaço para o tamanho da informação a ser Descriptografado
+        ms = New IO.MemoryStream
+        'Cria o Objeto auxiliar para Descriptografar
+        CryptoS = New Security.Cryptography.CryptoStream(ms, Desproviderc.CreateDecryptor(KeyV, rgbIV), Security.Cryptography.CryptoStreamMode.Write)
+        'Escreve a Informação Criptografada no Objeto criado sem criptografar(ms)
+        CryptoS.Write(ByteArray, 0, ByteArray.Length)
+        'Trecho necessario para finalizar o processo de Descriptografia.
+        CryptoS.FlushFinalBlock()
+        'Passa a informação Descriptografada
+        ResultString = Text.Encoding.UTF8.GetString(ms.ToArray)
 
         Return ResultString
 
